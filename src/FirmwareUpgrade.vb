@@ -1,0 +1,58 @@
+Public Class FirmwareUpgrade
+
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        Me.Close()
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Dim Ricevuto() As Byte = New Byte(0) {}
+        Dim NewMex As SerialPortManagerControl.MessageFromPC
+
+        NewMex.Adr = destination.Text
+        NewMex.Com = 99
+
+        ' The payload is four bytes and Len must match. Only the first byte differs from the
+        ' message Timer1_Tick sends.
+        ReDim Ricevuto(3)
+        Ricevuto(0) = &HBB
+        Ricevuto(1) = &H50
+        Ricevuto(2) = &H52
+        Ricevuto(3) = &H43
+        NewMex.Len = 4
+        NewMex.dataBuffer = Ricevuto
+        Serial.SerialManager.SendSerialMessage(NewMex, 5000)
+
+        ' Timer1_Tick sets Status 22 after its own send.
+        Status = 21
+        SecondaryStatus = 0
+    End Sub
+
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+        Dim Ricevuto() As Byte = New Byte(0) {}
+        Dim NewMex As SerialPortManagerControl.MessageFromPC
+
+        ' Disabled first so that each time it is enabled, the source address gets the message only
+        ' once.
+        Timer1.Enabled = False
+
+        NewMex.Adr = source.Text
+        NewMex.Com = 99
+
+        ReDim Ricevuto(3)
+        Ricevuto(0) = &HBA
+        Ricevuto(1) = &H50
+        Ricevuto(2) = &H52
+        Ricevuto(3) = &H43
+        NewMex.Len = 4
+        NewMex.dataBuffer = Ricevuto
+        Serial.SerialManager.SendSerialMessage(NewMex, 5000)
+
+        Status = 22
+        SecondaryStatus = 0
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+
+    End Sub
+
+End Class
