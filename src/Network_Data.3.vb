@@ -530,3 +530,14 @@ Partial Public Class Network_Data
     End Sub
 
 End Class
+
+Partial Public Class Network_Data
+    Public Sub StartSearch()
+    End Sub
+    Private Sub StopReadData()
+    End Sub
+    Private Sub ResetSnifferTable()
+    End Sub
+    Private Sub UpdateNodeProperty()
+    End Sub
+End Class

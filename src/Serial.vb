@@ -336,9 +336,9 @@ Module Serial
                             CommLog.AddNormalString("<- Connection success", System.Drawing.Color.Green)
 
 
-                            If Form1.Visible = True Then
+                            If Start_Point.Visible = True Then
                                 Network_Finder.Close()
-                                Form1.Close()
+                                Start_Point.Close()
                                 Network_Data.MdiParent = MainForm
                                 Network_Data.Width = 983
                                 Network_Data.Height = 650
@@ -351,7 +351,7 @@ Module Serial
                             '********************
                             If AutoScan.Visible = True Then
                                 AutoScan.Close()
-                                Form1.Close()
+                                Start_Point.Close()
                                 Network_Data.MdiParent = MainForm
                                 Network_Data.Width = 983
                                 Network_Data.Height = 650

@@ -1,0 +1,4 @@
+Public Class AutoScan
+    Public ChannelValue(14) As Integer
+    Public channelToTest As Integer
+End Class

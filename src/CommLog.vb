@@ -1,0 +1,4 @@
+Public Class CommLog
+    Public Sub AddNormalString(ByVal text As String, ByVal color As Color)
+    End Sub
+End Class

@@ -1,0 +1,3 @@
+Public Class Connect_Form
+
+End Class

@@ -1,0 +1,3 @@
+Public Class CreateNet
+
+End Class

@@ -1,0 +1,4 @@
+Public Class DataForm
+    Public Sub DataInterpreter(ByVal buffer() As Byte)
+    End Sub
+End Class

@@ -1,0 +1,3 @@
+Public Class Network_Finder
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Start_Point
+
+End Class
