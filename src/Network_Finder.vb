@@ -1,3 +1,98 @@
 Public Class Network_Finder
 
+    ''' <summary>
+    ''' Search: Finder_Option gives the channels and the scan time, then Timer1 runs the search.
+    ''' </summary>
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        'Finder_Option dimensions AvailableChannel only when the user confirms
+        AvailableChannel = Nothing
+        Finder_Option.ShowDialog()
+        If AvailableChannel Is Nothing Then Exit Sub
+
+        NetTable.Tables("Network").Rows.Clear()
+        Label3.Text = "Network Found = 0"
+        progress.Maximum = AvailableChannel.Length
+        progress.Value = 0
+        Button1.Enabled = False
+
+        'the first tick dissociates the sniffer
+        Status = 3
+        SecondaryStatus = 2
+        Timer1.Interval = 100
+        Timer1.Enabled = True
+    End Sub
+
+    ''' <summary>
+    ''' The channel loop: 99 first (Serial Case 3 restarts the timer), then 48 on each channel of
+    ''' AvailableChannel (Serial Case 2 counts ChannelIndex and restarts the timer).
+    ''' </summary>
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+        Dim sm As New SerialPortManagerControl.MessageFromPC
+        Timer1.Enabled = False
+
+        If Status = 3 And SecondaryStatus = 2 Then
+            'dissociate sniffer from its network
+            info_message.Text = "Dissociate sniffer..."
+            sm.Adr = 0
+            sm.Com = 99
+            sm.Len = 0
+            sm.dataBuffer = Nothing
+            CommLog.AddNormalString("-> Dissociate sniffer", Color.Blue)
+            SerialManager.SendSerialMessage(sm, 5000)
+            Exit Sub
+        End If
+
+        If ChannelIndex > AvailableChannel.Length - 1 Then
+            'all channels done
+            Status = 0
+            SecondaryStatus = 0
+            Button1.Enabled = True
+            info_message.Text = "Search is over"
+            CommLog.AddNormalString("<- Network search is over", Color.Green)
+            Exit Sub
+        End If
+
+        'find networks on channel
+        Status = 2
+        SecondaryStatus = 0
+        sm.Adr = 0
+        sm.Com = 48
+        sm.Len = 2
+        sm.dataBuffer = New Byte() {AvailableChannel(ChannelIndex), TimeToScan}
+        info_message.Text = "Search on channel " & AvailableChannel(ChannelIndex) & "..."
+        CommLog.AddNormalString("-> Find networks on channel " & AvailableChannel(ChannelIndex), Color.Blue)
+        ' The sniffer scans for 2 ^ (TimeToScan - 6) seconds (4 s for 8), then answers: the reply
+        ' timeout is 5 s longer.
+        SerialManager.SendSerialMessage(sm, (2 ^ (TimeToScan - 6) + 5) * 1000)
+    End Sub
+
+    ''' <summary>
+    ''' Joins the selected network (Status 4/5); with another text than "Connect" the finder
+    ''' chooses the service network for NewDevice (Status 4/6).
+    ''' </summary>
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        If DataGridView1.SelectedRows.Count = 0 Then
+            MsgBox("Select a network in the list", MsgBoxStyle.Information, "Network Finder")
+            Exit Sub
+        End If
+
+        Dim r As DataRowView = DataGridView1.SelectedRows(0).DataBoundItem
+        Dim channel As Integer = r("Channel")
+        Dim panID As Integer = CInt("&H" & r("PanID"))
+
+        Dim sm As New SerialPortManagerControl.MessageFromPC
+        sm.Adr = 0
+        sm.Com = 110
+        sm.Len = 3
+        sm.dataBuffer = New Byte() {channel, panID \ 256, panID And 255}
+
+        Status = 4
+        If Button2.Text = "Connect" Then
+            SecondaryStatus = 5
+        Else
+            SecondaryStatus = 6
+        End If
+        CommLog.AddNormalString("-> Associate sniffer to channel " & channel & " PanID 0x" & r("PanID"), Color.Blue)
+        SerialManager.SendSerialMessage(sm, 5000)
+    End Sub
 End Class
