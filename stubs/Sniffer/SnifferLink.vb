@@ -224,7 +224,6 @@ Public Class SnifferLink
                 ElseIf prc AndAlso data(0) = &HAA Then
                     dev.ResetCounter += 1
                     dev.ResetTime = DateTime.Now
-                    dev.Buzzer = False
                 Else
                     Dim target As RadioNetwork = Nothing
                     If dev.PendingChannel >= 0 Then target = m.FindNetwork(dev.PendingChannel, dev.PendingPan)
