@@ -141,12 +141,12 @@ Partial Public Class Network_Data
         End If
     End Function
 
-    Private Sub DataGridView1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub DataGridView1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Data1.MouseUp
         ' Empty means no press is pending, so mouse moves no longer start a drag.
         dragBoxFromMouseDown = Rectangle.Empty
     End Sub
 
-    Private Sub Tree_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
+    Private Sub Tree_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles TreeView1.DragEnter
         If e.Data.GetDataPresent(System.Windows.Forms.DataFormats.Text) Then
             e.Effect = System.Windows.Forms.DragDropEffects.Move
         Else
@@ -154,7 +154,7 @@ Partial Public Class Network_Data
         End If
     End Sub
 
-    Private Sub Tree_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
+    Private Sub Tree_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles TreeView1.DragDrop
 
         'Recupera info
         Dim addressInfo As String
@@ -176,7 +176,7 @@ Partial Public Class Network_Data
     ''' This runs on the grid while its drag is in progress, so the tree selection follows the
     ''' cursor and AddNode reads it at the drop.
     ''' </summary>
-    Private Sub DataGridView1_QueryContinueDrag(ByVal sender As Object, ByVal e As System.Windows.Forms.QueryContinueDragEventArgs)
+    Private Sub DataGridView1_QueryContinueDrag(ByVal sender As Object, ByVal e As System.Windows.Forms.QueryContinueDragEventArgs) Handles Data1.QueryContinueDrag
         Dim tPoint As Point
         Dim hit As TreeViewHitTestInfo
 
@@ -192,7 +192,7 @@ Partial Public Class Network_Data
 
     End Sub
 
-    Private Sub DataGridView1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub DataGridView1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Data1.MouseMove
         If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
 
             If Data1.RowCount = 0 Then Exit Sub
@@ -223,7 +223,7 @@ Partial Public Class Network_Data
         End If
     End Sub
 
-    Private Sub Tree_DragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
+    Private Sub Tree_DragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles TreeView1.DragOver
         Dim tPoint As Point
         Dim hit As TreeViewHitTestInfo
 
@@ -242,16 +242,16 @@ Partial Public Class Network_Data
             Else : e.Effect = DragDropEffects.Move
             End If
         Else
-            ' Over a zone node the limit is 6 children. Below that, the effect stays as
+            ' Over a zone node the limit is the same 11 children. Below that, the effect stays as
             ' Tree_DragEnter set it.
-            If hit.Node.Nodes.Count >= 6 And hit.Node.Level = 0 Then
+            If hit.Node.Nodes.Count >= 11 And hit.Node.Level = 0 Then
                 e.Effect = DragDropEffects.None
             End If
         End If
 
     End Sub
 
-    Private Sub Tree_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub Tree_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TreeView1.MouseMove
         If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
             If TreeView1.Nodes.Count = 0 Then Exit Sub
             If TreeView1.SelectedNode Is Nothing Then Exit Sub
@@ -277,7 +277,7 @@ Partial Public Class Network_Data
         End If
     End Sub
 
-    Private Sub DataGridView1_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
+    Private Sub DataGridView1_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Data1.DragEnter
         'Stabilisce sono per il tree visualizza qualcosa
         If e.Data.GetDataPresent(System.Windows.Forms.DataFormats.Text) Then
             e.Effect = Windows.Forms.DragDropEffects.Move
@@ -286,7 +286,7 @@ Partial Public Class Network_Data
         End If
     End Sub
 
-    Private Sub DataGridView1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
+    Private Sub DataGridView1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Data1.DragDrop
         'Drag droppato nella griglia
         'Diversamente da quanto avviene nel cambio zona idronica, qui si deve
         'individuare il device indicato dal drag and drop e determinare
@@ -360,7 +360,7 @@ Partial Public Class Network_Data
     End Sub
 
 #End Region
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         ' The button text holds the search state: "&Start Search" starts a search, and any other
         ' text stops it.
         If Button5.Text = "&Start Search" Then

@@ -338,7 +338,7 @@ Partial Public Class Network_Data
     End Sub
 
 
-    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         Enabled = False
         NewDevice.MdiParent = MainForm
         NewDevice.Show()
@@ -402,7 +402,7 @@ Partial Public Class Network_Data
         End If
     End Sub
 
-    Private Sub property_name_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub property_name_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles property_name.KeyPress, Property_ZoneName.KeyPress, property_time.KeyPress
         ' Enter (carriage return, 0x0D) commits the edit right away.
         If Asc(e.KeyChar) = &HD Then
             UpdateNodeProperty()
@@ -414,19 +414,19 @@ Partial Public Class Network_Data
     ''' Leaving any property field also commits the edit, so changes made without pressing Enter are
     ''' kept.
     ''' </summary>
-    Private Sub property_name_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub property_name_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles property_name.Leave
         UpdateNodeProperty()
     End Sub
 
-    Private Sub Property_ZoneName_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Property_ZoneName_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Property_ZoneName.Leave
         UpdateNodeProperty()
     End Sub
 
-    Private Sub ComboBox1_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox1_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.Leave
         UpdateNodeProperty()
     End Sub
 
-    Private Sub property_time_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub property_time_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles property_time.Leave
         UpdateNodeProperty()
     End Sub
 
@@ -442,7 +442,7 @@ Partial Public Class Network_Data
         Label3.BackColor = Color.Red
     End Sub
 
-    Private Sub DataGridView1_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs)
+    Private Sub DataGridView1_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles Data1.CellPainting
         Dim gridBrush, backColorBrush As SolidBrush
         Dim gridLinePen As Pen
         Dim rect As Rectangle
@@ -529,15 +529,4 @@ Partial Public Class Network_Data
         End Try
     End Sub
 
-End Class
-
-Partial Public Class Network_Data
-    Public Sub StartSearch()
-    End Sub
-    Private Sub StopReadData()
-    End Sub
-    Private Sub ResetSnifferTable()
-    End Sub
-    Private Sub UpdateNodeProperty()
-    End Sub
 End Class
