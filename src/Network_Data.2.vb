@@ -339,7 +339,8 @@ Partial Public Class Network_Data
                 Exit Sub
             End If
         End If
-        TreeView1.Nodes.Remove(NodoCentrale(0)) : Me.Data1.Rows(RowIndex).DefaultCellStyle.BackColor = Color.White
+        ' A slave sits in its zone's collection, not in the tree's root one, so it removes itself.
+        NodoCentrale(0).Remove() : Me.Data1.Rows(RowIndex).DefaultCellStyle.BackColor = Color.White
 
         If TreeView1.Nodes.Count = 0 Then : Me.Button7.Enabled = False
         Else : Me.Button7.Enabled = True

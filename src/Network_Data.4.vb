@@ -484,7 +484,7 @@ Partial Public Class Network_Data
             End If
             TreeView1.Nodes.Remove(t.Parent)
         Else
-            TreeView1.Nodes.Remove(t)
+            t.Remove()
         End If
         Dim r As DataRow() = Router.Tables("Device").Select("Address = '" & nd.Address & "'")
         If r.Length > 0 Then r(0).Item("Modificato") = "<"
