@@ -175,7 +175,9 @@ Partial Public Class Network_Data
     End Sub
 
     Private Sub Data1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Data1.SelectionChanged
-        If Data1.CurrentRow Is Nothing Then Exit Sub
+        ' Only a selected row is shown; a drop that deselects the dragged row leaves the fields
+        ' to the tree node.
+        If Data1.CurrentRow Is Nothing OrElse Data1.SelectedRows.Count = 0 Then Exit Sub
         If Data1.CurrentRow.DataBoundItem Is Nothing Then Exit Sub
         ShowRowProperty(CType(Data1.CurrentRow.DataBoundItem, DataRowView).Row)
     End Sub
@@ -389,7 +391,6 @@ Partial Public Class Network_Data
         Label3.Text = "Update network in progress, wait..."
         Label3.BackColor = Color.Red
         CommLog.AddNormalString("-> Update network", Color.Blue)
-        ProgressForm.MdiParent = MainForm
         ProgressForm.Show()
         ProgressForm.Label1.Text = "Update Network Structure... please wait"
         TimerWrite.Interval = 100
