@@ -197,6 +197,8 @@ Partial Public Class Network_Data
     ''' Slaves need their master node to exist first, so the pass order matters.
     ''' </summary>
     Private Sub UpdateTree()
+        ' Masters go in as new zones only with no selection; Mono keeps a selection past Nodes.Clear.
+        TreeView1.SelectedNode = Nothing
         TimerLamp.Enabled = False
         Button4.BackColor = Color.FromName("Control")
         Dim i, k As Integer

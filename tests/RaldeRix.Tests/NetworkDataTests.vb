@@ -3,13 +3,19 @@ Imports System.Drawing
 Imports System.Reflection
 Imports System.Windows.Forms
 Imports Xunit
-Imports F = RaldeRix.My.MyProject.Forms
 
 ' Network_Data against the stand-in's main network: masters 1 (Zone A, terminal) and 4 (Zone B),
 ' slaves 2, 3 and 5, plain router 6, silent device 7.
 <Collection("Program")>
 Public Class NetworkDataTests
     Private ReadOnly fx As ProgramFixture
+
+    ' The program's default form instances (use on its UI thread only).
+    Private Shared ReadOnly Property F As RaldeRix.My.MyProject.MyForms
+        Get
+            Return RaldeRix.My.MyProject.Forms
+        End Get
+    End Property
 
     Public Sub New(f As ProgramFixture)
         fx = f
@@ -101,9 +107,9 @@ Public Class NetworkDataTests
     End Function
 
     ' What DataGridView1_MouseMove puts on a drag from the grid.
-    Private Shared Function Payload(address As Integer, Optional short As String = Nothing) As String
+    Private Shared Function Payload(address As Integer, Optional sh As String = Nothing) As String
         Dim r As DataRow = F.Network_Data.Router.Tables("Device").Select("ADDRESS = " & address)(0)
-        Return r("MAC") & "," & r("ADDRESS") & "," & r("ZonaIdronica") & "," & r("NomeEsteso") & "," & If(short, CStr(r("SHORT")))
+        Return r("MAC") & "," & r("ADDRESS") & "," & r("ZonaIdronica") & "," & r("NomeEsteso") & "," & If(sh, CStr(r("SHORT")))
     End Function
 
     Private Shared Function Node(address As Integer) As TreeNode
@@ -116,7 +122,7 @@ Public Class NetworkDataTests
         Assert.True(fx.WaitFor(Function()
                                    For Each frm As Form In Application.OpenForms
                                        If frm.Text = title AndAlso frm.Visible Then
-                                           Dim combo As ComboBox = Find(Of ComboBox)(frm, Function(x) True)
+                                           Dim combo As ComboBox = Find(Of ComboBox)(frm, Function(x) x.GetType() Is GetType(ComboBox) AndAlso x.DropDownStyle = ComboBoxStyle.DropDown)
                                            combo.Text = path
                                            Find(Of Button)(frm, Function(x) x.Text.Replace("&", "") = "Save" OrElse x.Text.Replace("&", "") = "Open").PerformClick()
                                            Return True
@@ -178,7 +184,7 @@ Public Class NetworkDataTests
         Dim before As String = String.Join("/", cols.Select(Function(c) Column(c)))
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "rx" & Guid.NewGuid().ToString("N") & ".cfg")
         ClickWithFile(Function() F.Network_Data.Button10, "Save configuration as", path)
-        Assert.True(IO.File.Exists(path))
+        Assert.True(fx.WaitFor(Function() IO.File.Exists(path)))
         fx.Ui(Sub()
                   F.Network_Data.Router.Tables("Device").Clear()
                   F.Network_Data.TreeView1.Nodes.Clear()
@@ -210,7 +216,7 @@ Public Class NetworkDataTests
                           m.FindDevice(1).Memory(&H86) = 9
                       End Sub)
         Assert.Equal("Idronic Zone: Zone A{Master 1: Living{Terminal}|Slave  2: Kitchen|Slave  3: Bath|Slave  9: ?}|Idronic Zone: Zone B{Master 4: ?|Slave  5: Store}", TreeText())
-        Assert.Equal("3|3|0000", fx.Ui(Function() Node(4).ImageIndex & "|" & Node(9).ImageIndex & "|" & CType(Node(9).Tag, RaldeRix.NodeInfo).ShortAddress))
+        Assert.Equal("3|3|True|True", fx.Ui(Function() Node(4).ImageIndex & "|" & Node(9).ImageIndex & "|" & CType(Node(4).Tag, RaldeRix.NodeInfo).Offline & "|" & CType(Node(9).Tag, RaldeRix.NodeInfo).Offline))
     End Sub
 
     <Fact>
