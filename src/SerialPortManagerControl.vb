@@ -151,6 +151,12 @@ Public Class SerialPortManagerControl
             Me.Comm.PortName = PortName
             Me.Comm.BaudRate = 38400
             Me.Comm.Open()
+            ' Mono's SerialPort never raises DataReceived, so there a reader thread hands the bytes on.
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then
+                Dim reader As New Thread(AddressOf ReadWhileOpen)
+                reader.IsBackground = True
+                reader.Start()
+            End If
 
         Catch ex As Exception
 
@@ -173,6 +179,15 @@ Public Class SerialPortManagerControl
         Catch ex As Exception
         End Try
 
+    End Sub
+
+    Private Sub ReadWhileOpen()
+        Do While Me.Comm.IsOpen
+            Try
+                If Me.Comm.BytesToRead > 0 Then Comm_DataReceived(Me.Comm, Nothing) Else Thread.Sleep(5)
+            Catch ex As Exception
+            End Try
+        Loop
     End Sub
 
     Private Sub Comm_DataReceived(ByVal sender As Object, ByVal e As IO.Ports.SerialDataReceivedEventArgs) Handles Comm.DataReceived

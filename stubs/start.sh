@@ -1,7 +1,7 @@
 #!/bin/bash
 # Start RaldeRix against the sniffer stand-in (no real radio coordinator attached).
-# Installs what is missing (Debian), builds the program, the stand-in and the pty preload library,
-# makes a cups-pdf print queue the default, starts Xvfb when DISPLAY is unset, links a pty pair
+# Installs what is missing (stubs/setup.sh: Debian packages, the pty preload library, a cups-pdf
+# default print queue), builds the program and the stand-in, starts Xvfb when DISPLAY is unset, links a pty pair
 # (program side /dev/ttyS80, stand-in side /tmp/raldeix-sniffer), starts the stand-in and runs the
 # program in the foreground. SNIFFER_SILENT=1 makes the stand-in answer nothing.
 set -e
@@ -9,33 +9,10 @@ cd "$(dirname "$0")/.."
 ROOT=$PWD
 PORT=${RALDERIX_PORT:-/dev/ttyS80}
 PEER=${RALDERIX_PEER:-/tmp/raldeix-sniffer}
-SUDO=""; [ "$(id -u)" = 0 ] || SUDO=sudo
-
-missing=""
-for p in mono-runtime libmono-system-windows-forms4.0-cil libmono-system-data4.0-cil socat xvfb cups printer-driver-cups-pdf; do
-    dpkg -s "$p" >/dev/null 2>&1 || missing="$missing $p"
-done
-if [ -n "$missing" ]; then
-    $SUDO apt-get update
-    DEBIAN_FRONTEND=noninteractive $SUDO apt-get install -y $missing
-fi
-
+bash stubs/setup.sh
 dotnet build src/RaldeRix.vbproj
 dotnet build stubs/Sniffer/Sniffer.vbproj
-gcc -shared -fPIC -o stubs/preload/ttyfix.so stubs/preload/ttyfix.c -ldl
 PRELOAD=$ROOT/stubs/preload/ttyfix.so
-
-# Print queue (Mono's print preview needs a printer).
-if ! pgrep -x cupsd >/dev/null; then
-    $SUDO cupsd || true
-    for i in $(seq 50); do lpstat -r 2>/dev/null | grep -q "is running" && break; sleep 0.1; done
-fi
-if ! lpstat -d 2>/dev/null | grep -q "destination: PDF"; then
-    PPD=$(lpinfo -m 2>/dev/null | awk '/cups-pdf\/CUPS-PDF_opt.ppd/ {print $1; exit}')
-    [ -n "$PPD" ] || PPD=$(lpinfo -m 2>/dev/null | awk '/CUPS-PDF/ {print $1; exit}')
-    $SUDO lpadmin -p PDF -E -v cups-pdf:/ -m "$PPD" || true
-    $SUDO lpadmin -d PDF || true
-fi
 
 PIDS=""
 cleanup() { for p in $PIDS; do kill "$p" 2>/dev/null || true; done; }

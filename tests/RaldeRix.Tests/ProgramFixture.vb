@@ -1,0 +1,142 @@
+''' <summary>
+''' Brings up the stand-in sniffer on one end of a socat pty pair and the program on its own UI
+''' thread, started the way My.Application starts it, with the other end among its serial ports.
+''' </summary>
+Public Class ProgramFixture
+    Implements IDisposable
+
+    Public PortName As String
+    Public Link As Sniffer.SnifferLink
+    Public Model As Sniffer.SnifferModel
+    Private standInPath As String
+    Private standInPort As IO.FileStream
+    Private socat As Process
+    Private mainForm As Form
+
+    Public Sub New()
+        Dim n As Integer = 80
+        Do While IO.File.Exists("/dev/ttyS" & n) Or IO.File.Exists("/tmp/raldeix-test-" & n)
+            n += 1
+        Loop
+        PortName = "/dev/ttyS" & n
+        standInPath = "/tmp/raldeix-test-" & n
+        Process.Start("rm", "-f " & PortName & " " & standInPath).WaitForExit()
+        socat = Process.Start("socat", "pty,raw,echo=0,link=" & PortName & " pty,raw,echo=0,link=" & standInPath)
+        Dim waited As Integer = 0
+        Do Until (IO.File.Exists(PortName) And IO.File.Exists(standInPath)) Or waited > 100
+            Thread.Sleep(50) : waited += 1
+        Loop
+        ResetModel()
+
+        Dim ui As New Thread(Sub() RaldeRix.My.MyProject.Application.Run(New String() {}))
+        ui.SetApartmentState(ApartmentState.STA)
+        ui.IsBackground = True
+        ui.Start()
+        waited = 0
+        Do Until mainForm IsNot Nothing Or waited > 400
+            Thread.Sleep(50) : waited += 1
+            If Application.OpenForms.Count > 0 AndAlso Application.OpenForms(0).IsHandleCreated Then mainForm = Application.OpenForms(0)
+        Loop
+        WaitFor(Function() App.Connect_Form.Visible)
+    End Sub
+
+    ''' <summary>Puts a fresh default model behind a new stand-in link on the same pty.</summary>
+    Public Sub ResetModel()
+        If standInPort IsNot Nothing Then standInPort.Dispose()
+        Model = Sniffer.SnifferModel.CreateDefault()
+        Link = New Sniffer.SnifferLink(Model)
+        standInPort = New IO.FileStream(standInPath, IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.ReadWrite, 1)
+        Dim l As Sniffer.SnifferLink = Link, p As IO.FileStream = standInPort
+        Dim t As New Thread(Sub()
+                                Try
+                                    l.Run(p)
+                                Catch
+                                End Try
+                            End Sub)
+        t.IsBackground = True
+        t.Start()
+    End Sub
+
+    Public Sub Ui(ByVal action As Action)
+        mainForm.Invoke(action)
+    End Sub
+
+    Public Function Ui(Of T)(ByVal func As Func(Of T)) As T
+        Return CType(mainForm.Invoke(func), T)
+    End Function
+
+    Public Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal timeoutMs As Integer = 15000) As Boolean
+        Dim until As Date = Now.AddMilliseconds(timeoutMs)
+        Do
+            If Ui(condition) Then Return True
+            Thread.Sleep(50)
+        Loop While Now < until
+        Return False
+    End Function
+
+    ''' <summary>Waits for the program's modal message box, answers it and returns its text.</summary>
+    Public Function AnswerMsgBox(Optional ByVal contains As String = "", Optional ByVal result As DialogResult = DialogResult.OK, Optional ByVal timeoutMs As Integer = 15000) As String
+        Dim box As Form = Nothing
+        Dim text As String = Nothing
+        Assert.True(WaitFor(Function()
+                                box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.GetType().Name = "MessageBoxForm" And x.Visible)
+                                Return box IsNot Nothing
+                            End Function, timeoutMs), "no message box appeared (expected: " & contains & ")")
+        Ui(Sub()
+               text = CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
+               box.DialogResult = result
+           End Sub)
+        Assert.Contains(contains, text)
+        WaitFor(Function() Not box.Visible)
+        Return text
+    End Function
+
+    ''' <summary>Connects through Connect_Form as a user does, if not connected yet.</summary>
+    Public Sub Connect()
+        If Ui(Function() RaldeRix.Serial.SerialManager.SerialPortIsOpen) Then Exit Sub
+        Ui(Sub()
+               App.Connect_Form.WindowState = FormWindowState.Normal
+               RaldeRix.SerialPortOperations.GetAvailableSerialPort(App.Connect_Form.ListBox1)
+               App.Connect_Form.ListBox1.SelectedItem = PortName
+               App.Connect_Form.btn_Connect.PerformClick()
+           End Sub)
+        Assert.True(WaitFor(Function() App.MainForm.status_Stato.Text.StartsWith("Connected") And RaldeRix.Public_Data.Status = 0), "not connected")
+    End Sub
+
+    Public Sub Disconnect()
+        Ui(Sub() App.Connect_Form.btn_Disconnect.PerformClick())
+        WaitFor(Function() Not RaldeRix.Serial.SerialManager.SerialPortIsOpen)
+    End Sub
+
+    ''' <summary>Closes every window but Connect_Form and CommLog and sets the program idle.</summary>
+    Public Sub ResetProgram()
+        Ui(Sub()
+               For Each child As Form In App.MainForm.MdiChildren
+                   If Not child Is App.Connect_Form And Not child Is App.CommLog Then child.Close()
+               Next
+               RaldeRix.Public_Data.Status = 0
+               RaldeRix.Public_Data.SecondaryStatus = 0
+           End Sub)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Try
+            Process.Start("kill", CStr(socat.Id)).WaitForExit()
+        Catch
+        End Try
+    End Sub
+End Class
+
+<CollectionDefinition("Program")>
+Public Class ProgramCollection
+    Implements ICollectionFixture(Of ProgramFixture)
+End Class
+
+Public Module ProgramForms
+    ''' <summary>The program's own default form instances (valid on its UI thread only).</summary>
+    Friend ReadOnly Property App As RaldeRix.My.MyProject.MyForms
+        Get
+            Return RaldeRix.My.MyProject.Forms
+        End Get
+    End Property
+End Module
