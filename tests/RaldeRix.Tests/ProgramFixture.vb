@@ -40,16 +40,19 @@ Public Class ProgramFixture
         WaitFor(Function() App.Connect_Form.Visible)
     End Sub
 
-    ''' <summary>Puts a fresh default model behind a new stand-in link on the same pty.</summary>
+    ''' <summary>Puts a fresh default model behind the stand-in and lets it answer again.</summary>
     Public Sub ResetModel()
-        If standInPort IsNot Nothing Then standInPort.Dispose()
         Model = Sniffer.SnifferModel.CreateDefault()
+        If Link IsNot Nothing Then
+            Link.Model = Model
+            Link.Silent = False
+            Exit Sub
+        End If
         Link = New Sniffer.SnifferLink(Model)
         standInPort = New IO.FileStream(standInPath, IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.ReadWrite, 1)
-        Dim l As Sniffer.SnifferLink = Link, p As IO.FileStream = standInPort
         Dim t As New Thread(Sub()
                                 Try
-                                    l.Run(p)
+                                    Link.Run(standInPort)
                                 Catch
                                 End Try
                             End Sub)

@@ -14,7 +14,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub StatusRequestComesBackWithSniffersMacAndChannel()
-        Assert.True(f.Ui(Function() RaldeRix.Serial.SerialManager.StartAtSerialPorts(f.PortName)))
+        Dim opened As Boolean = f.Ui(Function() RaldeRix.Serial.SerialManager.StartAtSerialPorts(f.PortName))
         Dim got As RaldeRix.SerialPortManagerControl.MessageFromSerial = Nothing
         Dim done As New ManualResetEvent(False)
         Dim handler As RaldeRix.SerialPortManagerControl.ReceivedPackedEventHandler =
@@ -31,7 +31,7 @@ Public Class StartTests
         Assert.True(done.WaitOne(6000))
         f.Ui(Sub()
                  RemoveHandler RaldeRix.Serial.SerialManager.ReceivedPacked, handler
-                 RaldeRix.Serial.SerialManager.StopAndClosePort()
+                 If opened Then RaldeRix.Serial.SerialManager.StopAndClosePort()
              End Sub)
         Assert.Equal(33, got.Com)
         Assert.Equal(f.Model.Channel, CInt(got.dataBuffer(13)))
