@@ -66,7 +66,7 @@ Public Class DataForm
         Me.BindingContext(Dati, "Device").EndCurrentEdit()
         ' Only the rows changed since the read are marked pending (write = "").
         For Each r As DataRow In Dati.Tables("Device").Rows
-            If r.RowState = DataRowState.Modified Then r.Item("write") = ""
+            If CStr(r.Item("Value", DataRowVersion.Original)) <> CStr(r.Item("Value")) Then r.Item("write") = ""
         Next
         TimerWrite.Interval = 100
         TimerWrite.Enabled = True
