@@ -414,6 +414,23 @@ Partial Public Class Network_Data
         End If
     End Sub
 
+    ''' <summary>
+    ''' Enter on a master or slave that answers opens its own data (DataForm); on a terminal, the
+    ''' terminal's data.
+    ''' </summary>
+    Private Sub TreeView1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TreeView1.KeyPress
+        If Asc(e.KeyChar) <> &HD Then Exit Sub
+        If TreeView1.SelectedNode Is Nothing Then Exit Sub
+        Dim nd As NodeInfo = CType(TreeView1.SelectedNode.Tag, NodeInfo)
+        If (nd.Type = 0 Or nd.Type = 1) And Not nd.Offline Then
+            DataForm.DeviceAddress = nd.Address
+            DataForm.MdiParent = MainForm
+            DataForm.Show()
+        ElseIf nd.Type = 3 Then
+            menu_1.PerformClick()
+        End If
+    End Sub
+
     Private Sub ContextMenuStrip1_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip1.Opening
         Dim t As TreeNode = TreeView1.SelectedNode
         If t Is Nothing Then e.Cancel = True : Exit Sub
