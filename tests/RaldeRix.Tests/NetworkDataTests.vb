@@ -402,4 +402,37 @@ Public Class NetworkDataTests
         Assert.Equal("Idronic Zone: Zone A{Master 1: Living{Terminal}|Slave  3: Bath}|Idronic Zone: Zone B{Master 4: Office|Slave  5: Store}", TreeText())
         Assert.Equal("<", Cell(2, "Modificato"))
     End Sub
+
+    <Fact>
+    Public Sub ChangeGivesEveryDeviceTheNewDomain()
+        OpenAndSearch()
+        fx.Ui(Sub()
+                  F.Network_Data.Button7.PerformClick()
+                  F.Network_Data.BeginInvoke(New MethodInvoker(Sub() F.Network_Data.Button2.PerformClick()))
+              End Sub)
+        ' The InputBox: its text box takes the new domain, then OK.
+        Assert.True(fx.WaitFor(Function()
+                                   For Each frm As Form In Application.OpenForms
+                                       Dim ok As Button = Find(Of Button)(frm, Function(x) x.Text = "OK")
+                                       If frm.Visible AndAlso ok IsNot Nothing AndAlso Find(Of TextBox)(frm, Function(x) True) IsNot Nothing Then
+                                           Find(Of TextBox)(frm, Function(x) True).Text = "Flat"
+                                           ok.PerformClick()
+                                           Return True
+                                       End If
+                                   Next
+                                   Return False
+                               End Function))
+        Assert.True(fx.WaitFor(Function() F.Network_Data.Label4.Text = "Flat" AndAlso F.Network_Data.TimerLamp.Enabled))
+        Assert.Equal("1=Flat;2=Flat;3=Flat;4=Flat;5=Flat;6=Flat;7=;", Column("newDomain"))
+    End Sub
+
+    <Fact>
+    Public Sub EnterOnADeviceOpensItsData()
+        OpenAndSearch()
+        fx.Ui(Sub()
+                  F.Network_Data.TreeView1.SelectedNode = Node(2)
+                  Raise(F.Network_Data.TreeView1, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+              End Sub)
+        Assert.True(fx.WaitFor(Function() F.DataForm.Visible AndAlso F.DataForm.DeviceAddress = 2))
+    End Sub
 End Class
