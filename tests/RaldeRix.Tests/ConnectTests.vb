@@ -8,12 +8,6 @@ Public Class ConnectTests
     End Sub
 
     ''' <summary>Runs a click that opens a modal box without waiting for it.</summary>
-    ''' <summary>A default model behind the same link (a new link would lose the next frame).</summary>
-    Private Sub FreshModel()
-        f.Model = Sniffer.SnifferModel.CreateDefault()
-        f.Link.Model = f.Model
-    End Sub
-
     Private Sub Later(ByVal a As Action)
         f.Ui(Function() App.MainForm).BeginInvoke(a)
     End Sub
@@ -21,7 +15,7 @@ Public Class ConnectTests
     <Fact>
     Public Sub ConnectFillsStatusBarAndShowsLauncherAndLog()
         If f.Ui(Function() RaldeRix.Serial.SerialManager.SerialPortIsOpen) Then f.Disconnect()
-        FreshModel()
+        f.ResetModel()
         f.Connect()
         Dim mac As String = "MAC: "
         For i As Integer = 7 To 0 Step -1

@@ -5,14 +5,8 @@ Public Class NetworkFinderTests
     Public Sub New(ByVal fixture As ProgramFixture)
         f = fixture
         f.ResetProgram()
-        FreshModel()
+        f.ResetModel()
         f.Connect()
-    End Sub
-
-    ''' <summary>A default model behind the same link (a new link would lose the next frame).</summary>
-    Private Sub FreshModel()
-        f.Model = Sniffer.SnifferModel.CreateDefault()
-        f.Link.Model = f.Model
     End Sub
 
     Private Sub Later(ByVal a As Action)
