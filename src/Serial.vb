@@ -251,10 +251,12 @@ Module Serial
                     CommLog.WindowState = FormWindowState.Minimized
                     CommLog.Show()
 
-                    'start network
+                    'start network, unless this is the refresh after a network was opened
                     '**************
-                    Start_Point.MdiParent = MainForm
-                    Start_Point.Show()
+                    If Not Network_Data.Visible Then
+                        Start_Point.MdiParent = MainForm
+                        Start_Point.Show()
+                    End If
 
                     'reset Status
                     Status = 0
