@@ -338,7 +338,7 @@ Partial Public Class Network_Data
     End Sub
 
 
-    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         Enabled = False
         NewDevice.MdiParent = MainForm
         NewDevice.Show()

@@ -795,7 +795,7 @@ Module Serial
                             ' router_initialize_sent and router_change_network_success!. Each step
                             ' selects rows by their previous state, so a repeated or out-of-order
                             ' reply cannot move a row forward.
-                            r = NewDevice.NewRouter.Tables("Device").Select("RequestStatus<>'selection_received' AND Enabled=true AND address='" & data.Adr & "'")
+                            r = NewDevice.NewRouter.Tables("Device").Select("RequestStatus='' AND Enabled=true AND address='" & data.Adr & "'")
                             If r.Length > 0 Then
                                 r(0)("RequestStatus") = "selection_received"
                                 r(0)("Info") = "success!"
