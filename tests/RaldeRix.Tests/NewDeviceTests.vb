@@ -1,0 +1,148 @@
+Imports System.Data
+Imports Xunit
+Imports F = RaldeRix.My.MyProject.Forms
+
+''' <summary>New devices: service network, search, initialisation and return (NewDevice, Serial.vb
+''' Cases 4/6, 4/16, 4/17, 8, 18, 19) against the stand-in's service network on channel 11.</summary>
+<Collection("Program")>
+Public Class NewDeviceTests
+    Private ReadOnly fx As ProgramFixture
+
+    Public Sub New(fixture As ProgramFixture)
+        fx = fixture
+        fx.ResetProgram()
+        fx.ResetModel()
+        fx.Connect()
+    End Sub
+
+    ' Network_Data open on the main network, New Node clicked, the service network set.
+    Private Sub OpenNewDevice()
+        fx.Ui(Sub()
+                 F.Network_Data.MdiParent = F.MainForm
+                 F.Network_Data.Show()
+                 F.Network_Data.Button9.PerformClick()
+                 F.NewDevice.serviceChannel = 11
+                 F.NewDevice.servicePanID = &HB0B
+             End Sub)
+    End Sub
+
+    ' Search clicked: the sniffer goes to the service network and the devices there are listed.
+    Private Sub Search()
+        fx.Ui(Sub() F.NewDevice.Button2.PerformClick())
+        Assert.True(fx.WaitFor(Function() F.NewDevice.Label2.Text.StartsWith("Devices found"), 20000))
+    End Sub
+
+    ' The list of found devices (on the UI thread only).
+    Private Shared Function Rows() As DataRowCollection
+        Return F.NewDevice.NewRouter.Tables("Device").Rows
+    End Function
+
+    Private Function ServiceNet() As Sniffer.RadioNetwork
+        Return fx.Model.FindNetwork(Sniffer.SnifferModel.ServiceChannel, Sniffer.SnifferModel.ServicePanID)
+    End Function
+
+    Private Shared Function MacText(d As Sniffer.RadioDevice) As String
+        Dim s As String = ""
+        For i As Integer = 7 To 0 Step -1
+            s &= d.MAC(i).ToString("X2")
+        Next
+        Return s
+    End Function
+
+    ' A 111 reply handled with Status 18, as a repeated or late reply would be.
+    Private Sub Reply111(address As Integer)
+        fx.Ui(Sub()
+                 Dim sm As New RaldeRix.SerialPortManagerControl.MessageFromPC
+                 sm.Adr = address : sm.Com = 111 : sm.Len = 4
+                 sm.dataBuffer = New Byte() {15, 60, &H34, 255}
+                 RaldeRix.SerialManager.SendSerialMessage(sm, 5000)
+                 RaldeRix.Public_Data.Status = 18
+             End Sub)
+        ' Case 18/111 sets Status 0 and restarts TimerCheck: stop it before it ticks.
+        Assert.True(fx.WaitFor(Function()
+                                  If RaldeRix.Public_Data.Status <> 0 Then Return False
+                                  F.NewDevice.TimerCheck.Enabled = False
+                                  Return True
+                              End Function))
+    End Sub
+
+    <Fact>
+    Public Sub ServiceNetworkIsStoredFromTheAssociateReply()
+        OpenNewDevice()
+        ' What the finder's service mode sends for the chosen network (Case 4/6).
+        fx.Ui(Sub()
+                 Dim sm As New RaldeRix.SerialPortManagerControl.MessageFromPC
+                 sm.Adr = 0 : sm.Com = 110 : sm.Len = 3
+                 sm.dataBuffer = New Byte() {20, &H22, &H22}
+                 RaldeRix.SerialManager.SendSerialMessage(sm, 5000)
+                 RaldeRix.Public_Data.Status = 4
+                 RaldeRix.Public_Data.SecondaryStatus = 6
+             End Sub)
+        fx.AnswerMsgBox("Service Network is changed")
+        Assert.Equal(20, fx.Ui(Function() F.NewDevice.serviceChannel))
+        Assert.Equal(&H2222, fx.Ui(Function() F.NewDevice.servicePanID))
+    End Sub
+
+    <Fact>
+    Public Sub SearchListsTheServiceNetworkDevices()
+        OpenNewDevice()
+        Search()
+        Assert.Equal(11, fx.Model.Channel)
+        Dim expected = ServiceNet().Devices.Select(Function(d) d.Address & "/" & MacText(d)).OrderBy(Function(s) s).ToList()
+        Dim listed = fx.Ui(Function() Rows().Cast(Of DataRow)().Select(Function(r) r("Address") & "/" & r("MAC")).OrderBy(Function(s) s).ToList())
+        Assert.Equal(expected, listed)
+    End Sub
+
+    <Fact>
+    Public Sub InitialisingAnEnabledRowMovesItToTheMainNetworkAndReturns()
+        OpenNewDevice()
+        Search()
+        Dim moved = ServiceNet().Devices(0), kept = ServiceNet().Devices(1)
+        Dim states As New List(Of String)
+        fx.Ui(Sub()
+                 AddHandler F.NewDevice.NewRouter.Tables("Device").ColumnChanged,
+                     Sub(s, e) If e.Column.ColumnName = "RequestStatus" Then states.Add(CStr(e.ProposedValue))
+                 For Each r As DataRow In Rows()
+                     r("Enabled") = (CInt(r("Address")) = moved.Address)
+                 Next
+                 F.NewDevice.Button3.PerformClick()
+             End Sub)
+        Assert.True(fx.WaitFor(Function() Not F.NewDevice.Visible AndAlso F.Network_Data.Enabled, 30000))
+        Assert.Equal({"selection_received", "router_initialize_sent", "router_change_network_success!"}, states.ToArray())
+        ' Moved to the main network; the disabled row's device stayed on the service network.
+        Dim main = fx.Model.FindNetwork(15, &H1234)
+        Assert.Contains(moved, main.Devices)
+        Assert.Contains(kept, ServiceNet().Devices)
+        Assert.True(fx.WaitFor(Function() fx.Model.Channel = 15 AndAlso fx.Model.PanID = &H1234))
+        ' refreshList: Network_Data searches the main network again and finds the new device.
+        Dim mac = MacText(moved)
+        Assert.True(fx.WaitFor(Function() F.Network_Data.Router.Tables("Device").Select("MAC = '" & mac & "'").Length = 1, 60000))
+    End Sub
+
+    <Fact>
+    Public Sub RepeatedSelectionReplyCannotMoveARowBackwards()
+        OpenNewDevice()
+        Search()
+        fx.Ui(Sub()
+                 Rows()(0)("Enabled") = True
+                 Rows()(0)("RequestStatus") = "router_initialize_sent"
+             End Sub)
+        Reply111(CInt(fx.Ui(Function() Rows()(0)("Address"))))
+        Assert.Equal("router_initialize_sent", fx.Ui(Function() CStr(Rows()(0)("RequestStatus"))))
+    End Sub
+
+    <Fact>
+    Public Sub DisabledRowIsLeftAlone()
+        OpenNewDevice()
+        Search()
+        Reply111(CInt(fx.Ui(Function() Rows()(0)("Address"))))
+        Assert.Equal("", fx.Ui(Function() CStr(Rows()(0)("RequestStatus"))))
+        ' Initialise with no row enabled: nothing is sent to a device, the window just returns.
+        Dim before = fx.Link.Received.Count
+        fx.Ui(Sub() F.NewDevice.Button3.PerformClick())
+        Assert.True(fx.WaitFor(Function() Not F.NewDevice.Visible))
+        SyncLock fx.Link.Received
+            Assert.True(fx.Link.Received.Skip(before).All(Function(b) b(0) = 0))
+        End SyncLock
+    End Sub
+End Class
