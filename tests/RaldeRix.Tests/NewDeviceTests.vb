@@ -17,23 +17,23 @@ Public Class NewDeviceTests
     ' Network_Data open on the main network, New Node clicked, the service network set.
     Private Sub OpenNewDevice()
         fx.Ui(Sub()
-                 F.Network_Data.MdiParent = F.MainForm
-                 F.Network_Data.Show()
-                 F.Network_Data.Button9.PerformClick()
-                 F.NewDevice.serviceChannel = 11
-                 F.NewDevice.servicePanID = &HB0B
+                 App.Network_Data.MdiParent = App.MainForm
+                 App.Network_Data.Show()
+                 App.Network_Data.Button9.PerformClick()
+                 App.NewDevice.serviceChannel = 11
+                 App.NewDevice.servicePanID = &HB0B
              End Sub)
     End Sub
 
     ' Search clicked: the sniffer goes to the service network and the devices there are listed.
     Private Sub Search()
-        fx.Ui(Sub() F.NewDevice.Button2.PerformClick())
-        Assert.True(fx.WaitFor(Function() F.NewDevice.Label2.Text.StartsWith("Devices found"), 20000))
+        fx.Ui(Sub() App.NewDevice.Button2.PerformClick())
+        Assert.True(fx.WaitFor(Function() App.NewDevice.Label2.Text.StartsWith("Devices found"), 20000))
     End Sub
 
     ' The list of found devices (on the UI thread only).
     Private Shared Function Rows() As DataRowCollection
-        Return F.NewDevice.NewRouter.Tables("Device").Rows
+        Return App.NewDevice.NewRouter.Tables("Device").Rows
     End Function
 
     Private Function ServiceNet() As Sniffer.RadioNetwork
@@ -60,7 +60,7 @@ Public Class NewDeviceTests
         ' Case 18/111 sets Status 0 and restarts TimerCheck: stop it before it ticks.
         Assert.True(fx.WaitFor(Function()
                                   If RaldeRix.Public_Data.Status <> 0 Then Return False
-                                  F.NewDevice.TimerCheck.Enabled = False
+                                  App.NewDevice.TimerCheck.Enabled = False
                                   Return True
                               End Function))
     End Sub
@@ -78,8 +78,8 @@ Public Class NewDeviceTests
                  RaldeRix.Public_Data.SecondaryStatus = 6
              End Sub)
         fx.AnswerMsgBox("Service Network is changed")
-        Assert.Equal(20, fx.Ui(Function() F.NewDevice.serviceChannel))
-        Assert.Equal(&H2222, fx.Ui(Function() F.NewDevice.servicePanID))
+        Assert.Equal(20, fx.Ui(Function() App.NewDevice.serviceChannel))
+        Assert.Equal(&H2222, fx.Ui(Function() App.NewDevice.servicePanID))
     End Sub
 
     <Fact>
@@ -99,14 +99,14 @@ Public Class NewDeviceTests
         Dim moved = ServiceNet().Devices(0), kept = ServiceNet().Devices(1)
         Dim states As New List(Of String)
         fx.Ui(Sub()
-                 AddHandler F.NewDevice.NewRouter.Tables("Device").ColumnChanged,
+                 AddHandler App.NewDevice.NewRouter.Tables("Device").ColumnChanged,
                      Sub(s, e) If e.Column.ColumnName = "RequestStatus" Then states.Add(CStr(e.ProposedValue))
                  For Each r As DataRow In Rows()
                      r("Enabled") = (CInt(r("Address")) = moved.Address)
                  Next
-                 F.NewDevice.Button3.PerformClick()
+                 App.NewDevice.Button3.PerformClick()
              End Sub)
-        Assert.True(fx.WaitFor(Function() Not F.NewDevice.Visible AndAlso F.Network_Data.Enabled, 30000))
+        Assert.True(fx.WaitFor(Function() Not App.NewDevice.Visible AndAlso App.Network_Data.Enabled, 30000))
         Assert.Equal({"selection_received", "router_initialize_sent", "router_change_network_success!"}, states.ToArray())
         ' Moved to the main network; the disabled row's device stayed on the service network.
         Dim main = fx.Model.FindNetwork(15, &H1234)
@@ -115,7 +115,7 @@ Public Class NewDeviceTests
         Assert.True(fx.WaitFor(Function() fx.Model.Channel = 15 AndAlso fx.Model.PanID = &H1234))
         ' refreshList: Network_Data searches the main network again and finds the new device.
         Dim mac = MacText(moved)
-        Assert.True(fx.WaitFor(Function() F.Network_Data.Router.Tables("Device").Select("MAC = '" & mac & "'").Length = 1, 60000))
+        Assert.True(fx.WaitFor(Function() App.Network_Data.Router.Tables("Device").Select("MAC = '" & mac & "'").Length = 1, 60000))
     End Sub
 
     <Fact>
@@ -138,8 +138,8 @@ Public Class NewDeviceTests
         Assert.Equal("", fx.Ui(Function() CStr(Rows()(0)("RequestStatus"))))
         ' Initialise with no row enabled: nothing is sent to a device, the window just returns.
         Dim before = fx.Link.Received.Count
-        fx.Ui(Sub() F.NewDevice.Button3.PerformClick())
-        Assert.True(fx.WaitFor(Function() Not F.NewDevice.Visible))
+        fx.Ui(Sub() App.NewDevice.Button3.PerformClick())
+        Assert.True(fx.WaitFor(Function() Not App.NewDevice.Visible))
         SyncLock fx.Link.Received
             Assert.True(fx.Link.Received.Skip(before).All(Function(b) b(0) = 0))
         End SyncLock
