@@ -5,13 +5,19 @@ Imports Xunit
 ''' Cases 4/6, 4/16, 4/17, 8, 18, 19) against the stand-in's service network on channel 11.</summary>
 <Collection("Program")>
 Public Class NewDeviceTests
+    Implements IDisposable
     Private ReadOnly fx As ProgramFixture
 
     Public Sub New(fixture As ProgramFixture)
         fx = fixture
         fx.ResetProgram()
-        fx.ResetModel()
         fx.Connect()
+    End Sub
+
+    ' Network_Data's search after the return and the way back must not outlive the test.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        fx.ResetProgram()
+        Threading.Thread.Sleep(500)
     End Sub
 
     ' Network_Data open on the main network, New Node clicked, the service network set.
