@@ -14,10 +14,12 @@ Public Class NewDeviceTests
         fx.Connect()
     End Sub
 
-    ' Network_Data's search after the return and the way back must not outlive the test.
+    ' Network_Data's search after the return and the way back must not outlive the test; the
+    ' port is left closed as the start leaves it.
     Public Sub Dispose() Implements IDisposable.Dispose
         fx.ResetProgram()
         Threading.Thread.Sleep(500)
+        fx.Disconnect()
     End Sub
 
     ' Network_Data open on the main network, New Node clicked, the service network set.
