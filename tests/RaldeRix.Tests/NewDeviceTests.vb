@@ -11,6 +11,7 @@ Public Class NewDeviceTests
     Public Sub New(fixture As ProgramFixture)
         fx = fixture
         fx.ResetProgram()
+        fx.ResetModel()
         fx.Connect()
     End Sub
 
