@@ -85,12 +85,14 @@ Public Class ProgramFixture
                                 box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.GetType().Name = "MessageBoxForm" And x.Visible)
                                 Return box IsNot Nothing
                             End Function, timeoutMs), "no message box appeared (expected: " & contains & ")")
-        Ui(Sub()
-               text = CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
-               box.DialogResult = result
-           End Sub)
+        text = Ui(Function() CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
+        ' An answer given while the box is still starting its modal loop is lost, so it is repeated.
+        Dim tries As Integer = 0
+        Do
+            Ui(Sub() If box.Visible Then box.DialogResult = result)
+            tries += 1
+        Loop Until WaitFor(Function() Not box.Visible, 500) Or tries > 20
         Assert.Contains(contains, text)
-        WaitFor(Function() Not box.Visible)
         Return text
     End Function
 
