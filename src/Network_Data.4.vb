@@ -1,5 +1,3 @@
-Imports System.Drawing.Printing
-
 Partial Public Class Network_Data
     Inherits System.Windows.Forms.Form
 

@@ -1,7 +1,3 @@
-Imports System.Data
-Imports System.Windows.Forms
-Imports Xunit
-
 ' Device data windows (router info, terminal data, device data) against the stand-in's master 1.
 ' Expected values are taken from the stand-in's model, so other tests' writes do not matter.
 <Collection("Program")>

@@ -1,9 +1,3 @@
-Imports System.Data
-Imports System.Drawing
-Imports System.Reflection
-Imports System.Windows.Forms
-Imports Xunit
-
 ' Network_Data against the stand-in's main network: masters 1 (Zone A, terminal) and 4 (Zone B),
 ' slaves 2, 3 and 5, plain router 6, silent device 7.
 <Collection("Program")>

@@ -1,6 +1,3 @@
-Imports System.Data
-Imports Xunit
-
 ''' <summary>New devices: service network, search, initialisation and return (NewDevice, Serial.vb
 ''' Cases 4/6, 4/16, 4/17, 8, 18, 19) against the stand-in's service network on channel 11.</summary>
 <Collection("Program")>
