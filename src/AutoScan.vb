@@ -6,22 +6,16 @@ Public Class AutoScan
     ''' Dissociates the sniffer (Status 3/30); Serial Case 3 then starts Timer1.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim sm As New SerialPortManagerControl.MessageFromPC
-
         ListBox1.Items.Clear()
         ProgressBar1.Value = 0
         channelToTest = 12
         Button1.Enabled = False
         Label1.Text = "Dissociate sniffer..."
 
-        sm.Adr = 0
-        sm.Com = 99
-        sm.Len = 0
-        sm.dataBuffer = Nothing
         Status = 3
         SecondaryStatus = 30
         CommLog.AddNormalString("-> Dissociate sniffer", Color.Blue)
-        SerialManager.SendSerialMessage(sm, 5000)
+        SendCommand(0, 99, Nothing)
     End Sub
 
     ''' <summary>
@@ -29,7 +23,6 @@ Public Class AutoScan
     ''' channelToTest on), then creates a network on the quietest channel (Status 4/5).
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        Dim sm As New SerialPortManagerControl.MessageFromPC
         Dim i As Integer
         Timer1.Enabled = False
 
@@ -39,15 +32,11 @@ Public Class AutoScan
             ProgressBar1.Value = channelToTest - 12
         End If
 
-        sm.Adr = 0
         If channelToTest <= 26 Then
             Status = 30
             SecondaryStatus = 0
-            sm.Com = 49
-            sm.Len = 1
-            sm.dataBuffer = New Byte() {channelToTest}
             Label1.Text = "Measure channel " & channelToTest & "..."
-            SerialManager.SendSerialMessage(sm, 5000)
+            SendCommand(0, 49, New Byte() {channelToTest})
             Exit Sub
         End If
 
@@ -59,12 +48,9 @@ Public Class AutoScan
         Dim panID As Integer = New Random().Next(1, &HFFFF)
 
         Label1.Text = "Create network on channel " & (best + 12) & ", PanID 0x" & Hex(panID)
-        sm.Com = 110
-        sm.Len = 3
-        sm.dataBuffer = New Byte() {best + 12, panID \ 256, panID And 255}
         Status = 4
         SecondaryStatus = 5
         CommLog.AddNormalString("-> " & Label1.Text, Color.Blue)
-        SerialManager.SendSerialMessage(sm, 5000)
+        SendCommand(0, 110, New Byte() {best + 12, panID \ 256, panID And 255})
     End Sub
 End Class

@@ -26,15 +26,10 @@ Public Class Connect_Form
         '********************************************************
         MainForm.Cursor = Cursors.WaitCursor
         MainForm.status_Stato.Text = "Connecting..."
-        Dim sm As New SerialPortManagerControl.MessageFromPC
-        sm.Adr = 0
-        sm.Com = 33
-        sm.Len = 0
-        sm.dataBuffer = Nothing
         Status = 1
         SecondaryStatus = 0
         CommLog.AddNormalString("-> Sniffer status request on " & ListBox1.SelectedItem, Color.Blue)
-        SerialManager.SendSerialMessage(sm, 5000)
+        SendCommand(0, 33, Nothing)
     End Sub
 
     Private Sub btn_Disconnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Disconnect.Click

@@ -17,12 +17,7 @@ Partial Public Class Network_Data
     ''' carries nothing the program reads.
     ''' </summary>
     Private Sub ResetSnifferTable()
-        Dim m As SerialPortManagerControl.MessageFromPC
-        m.Adr = 0
-        m.Com = 50
-        m.Len = 0
-        m.dataBuffer = Nothing
-        Serial.SerialManager.SendSerialMessage(m, 5000)
+        SendCommand(0, 50, Nothing)
         Status = 0
         SecondaryStatus = 0
     End Sub
@@ -43,7 +38,6 @@ Partial Public Class Network_Data
     End Sub
 
     Private Sub TimerReadEntry_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerReadEntry.Tick
-        Dim m As SerialPortManagerControl.MessageFromPC
         ' timerNew counts the ticks in a row in which no device was added; PreviousCounter is the
         ' row count at the last growth. Three quiet ticks end the discovery.
         If Router.Tables("Device").Rows.Count = PreviousCounter Then
@@ -62,11 +56,7 @@ Partial Public Class Network_Data
             TimerRead.Enabled = True
             Exit Sub
         End If
-        m.Adr = 0
-        m.Com = 52
-        m.Len = 0
-        m.dataBuffer = Nothing
-        Serial.SerialManager.SendSerialMessage(m, 5000)
+        SendCommand(0, 52, Nothing)
         Status = 7
         SecondaryStatus = 0
     End Sub
@@ -77,17 +67,12 @@ Partial Public Class Network_Data
     ''' the tree is built.
     ''' </summary>
     Private Sub TimerRead_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerRead.Tick
-        Dim m As SerialPortManagerControl.MessageFromPC
         TimerRead.Enabled = False
         Dim rows As DataRow() = Router.Tables("Device").Select("Status = ''")
         If rows.Length > 0 Then
             rows(0).Item("Status") = "Read"
-            m.Adr = CInt(rows(0).Item("Address"))
-            m.Com = 78
-            m.Len = 0
-            m.dataBuffer = Nothing
-            CommLog.AddNormalString("-> Read device " & m.Adr, Color.Blue)
-            Serial.SerialManager.SendSerialMessage(m, 5000)
+            CommLog.AddNormalString("-> Read device " & rows(0).Item("Address"), Color.Blue)
+            SendCommand(CInt(rows(0).Item("Address")), 78, Nothing)
             Status = 9
             SecondaryStatus = 0
             Exit Sub
@@ -129,17 +114,12 @@ Partial Public Class Network_Data
     ''' and restarts this timer; Case 36 marks ?, ??, ??? and then Error).
     ''' </summary>
     Private Sub TestTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TestTimer.Tick
-        Dim m As SerialPortManagerControl.MessageFromPC
         TestTimer.Enabled = False
         Dim rows As DataRow() = Router.Tables("Device").Select("Status = ''")
         If rows.Length > 0 Then
             rows(0).Item("Status") = "Link"
-            m.Adr = CInt(rows(0).Item("Address"))
-            m.Com = 33
-            m.Len = 0
-            m.dataBuffer = Nothing
-            CommLog.AddNormalString("-> Link test device " & m.Adr, Color.Blue)
-            Serial.SerialManager.SendSerialMessage(m, 5000)
+            CommLog.AddNormalString("-> Link test device " & rows(0).Item("Address"), Color.Blue)
+            SendCommand(CInt(rows(0).Item("Address")), 33, Nothing)
             Status = 28
             SecondaryStatus = 0
             Exit Sub
@@ -446,13 +426,8 @@ Partial Public Class Network_Data
 
     Private Sub SendToNode(ByVal com As Integer, ByVal data As Byte(), ByVal newStatus As Integer, ByVal text As String)
         Dim nd As NodeInfo = CType(TreeView1.SelectedNode.Tag, NodeInfo)
-        Dim m As SerialPortManagerControl.MessageFromPC
-        m.Adr = nd.Address
-        m.Com = com
-        m.Len = data.Length
-        m.dataBuffer = data
         CommLog.AddNormalString("-> " & text & " device " & nd.Address, Color.Blue)
-        Serial.SerialManager.SendSerialMessage(m, 5000)
+        SendCommand(nd.Address, com, data)
         Status = newStatus
         SecondaryStatus = 0
     End Sub

@@ -27,18 +27,13 @@ Public Class Network_Finder
     ''' AvailableChannel (Serial Case 2 counts ChannelIndex and restarts the timer).
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        Dim sm As New SerialPortManagerControl.MessageFromPC
         Timer1.Enabled = False
 
         If Status = 3 And SecondaryStatus = 2 Then
             'dissociate sniffer from its network
             info_message.Text = "Dissociate sniffer..."
-            sm.Adr = 0
-            sm.Com = 99
-            sm.Len = 0
-            sm.dataBuffer = Nothing
             CommLog.AddNormalString("-> Dissociate sniffer", Color.Blue)
-            SerialManager.SendSerialMessage(sm, 5000)
+            SendCommand(0, 99, Nothing)
             Exit Sub
         End If
 
@@ -55,15 +50,11 @@ Public Class Network_Finder
         'find networks on channel
         Status = 2
         SecondaryStatus = 0
-        sm.Adr = 0
-        sm.Com = 48
-        sm.Len = 2
-        sm.dataBuffer = New Byte() {AvailableChannel(ChannelIndex), TimeToScan}
         info_message.Text = "Search on channel " & AvailableChannel(ChannelIndex) & "..."
         CommLog.AddNormalString("-> Find networks on channel " & AvailableChannel(ChannelIndex), Color.Blue)
         ' The sniffer scans for 2 ^ (TimeToScan - 6) seconds (4 s for 8), then answers: the reply
         ' timeout is 5 s longer.
-        SerialManager.SendSerialMessage(sm, (2 ^ (TimeToScan - 6) + 5) * 1000)
+        SendCommand(0, 48, New Byte() {AvailableChannel(ChannelIndex), TimeToScan}, (2 ^ (TimeToScan - 6) + 5) * 1000)
     End Sub
 
     ''' <summary>
@@ -80,12 +71,6 @@ Public Class Network_Finder
         Dim channel As Integer = r("Channel")
         Dim panID As Integer = CInt("&H" & r("PanID"))
 
-        Dim sm As New SerialPortManagerControl.MessageFromPC
-        sm.Adr = 0
-        sm.Com = 110
-        sm.Len = 3
-        sm.dataBuffer = New Byte() {channel, panID \ 256, panID And 255}
-
         Status = 4
         If Button2.Text = "Connect" Then
             SecondaryStatus = 5
@@ -93,6 +78,6 @@ Public Class Network_Finder
             SecondaryStatus = 6
         End If
         CommLog.AddNormalString("-> Associate sniffer to channel " & channel & " PanID 0x" & r("PanID"), Color.Blue)
-        SerialManager.SendSerialMessage(sm, 5000)
+        SendCommand(0, 110, New Byte() {channel, panID \ 256, panID And 255})
     End Sub
 End Class

@@ -49,16 +49,11 @@ Public Class NewDevice
     ''' Takes the sniffer to the service network (Status 4/16); Serial.vb then calls StartSearch.
     ''' </summary>
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Dim sm As New SerialPortManagerControl.MessageFromPC
         ShowServiceNetwork()
         networkLeft = True
         Button3.Enabled = False
         Label2.Text = "Jump to service network..."
-        sm.Adr = 0
-        sm.Com = 110
-        sm.Len = 3
-        sm.dataBuffer = New Byte() {serviceChannel, servicePanID \ 256, servicePanID And 255}
-        SerialManager.SendSerialMessage(sm, 5000)
+        SendCommand(0, 110, New Byte() {serviceChannel, servicePanID \ 256, servicePanID And 255})
         CommLog.AddNormalString("-> Jump to service network", Color.Blue)
         Status = 4
         SecondaryStatus = 16
@@ -104,8 +99,7 @@ Public Class NewDevice
     ''' no enabled row is left the window closes and the sniffer goes back to the old network.
     ''' </summary>
     Private Sub TimerCheck_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerCheck.Tick
-        Dim sm As New SerialPortManagerControl.MessageFromPC
-        Dim k() As Byte, i As Integer, s As String
+        Dim k() As Byte = Nothing, i As Integer, s As String, com As Integer
         Dim r() As DataRow
 
         If Status = 8 Then
@@ -118,11 +112,7 @@ Public Class NewDevice
                 Exit Sub
             End If
             lastCount = NewRouter.Tables("Device").Rows.Count
-            sm.Adr = 0
-            sm.Com = 52
-            sm.Len = 0
-            sm.dataBuffer = Nothing
-            SerialManager.SendSerialMessage(sm, 500)
+            SendCommand(0, 52, Nothing, 500)
             Exit Sub
         End If
 
@@ -144,7 +134,6 @@ Public Class NewDevice
 
         ProgressForm.MdiParent = MainForm
         ProgressForm.Show()
-        sm.Adr = r(0)("Address")
         Select Case r(0)("RequestStatus")
             Case "selection_received"
                 ' The main network's domain (the one Network_Data read) goes into the device's
@@ -158,20 +147,16 @@ Public Class NewDevice
                 For i = 0 To Math.Min(s.Length, 16) - 1
                     k(i + 3) = Asc(s.Chars(i))
                 Next
-                sm.Com = 83
-                sm.Len = 51
-                sm.dataBuffer = k
+                com = 83
                 Status = 18
                 SecondaryStatus = 0
-                ProgressForm.Label1.Text = "Send router information to device " & sm.Adr & "... please wait"
+                ProgressForm.Label1.Text = "Send router information to device " & r(0)("Address") & "... please wait"
             Case "router_initialize_sent"
                 ' The device moves to the network that 111 gave it.
-                sm.Com = 99
-                sm.Len = 0
-                sm.dataBuffer = Nothing
+                com = 99
                 Status = 18
                 SecondaryStatus = 0
-                ProgressForm.Label1.Text = "Change network of device " & sm.Adr & "... please wait"
+                ProgressForm.Label1.Text = "Change network of device " & r(0)("Address") & "... please wait"
             Case Else
                 ' The device's strings at 0xC0 are cleared; Serial.vb Case 19 goes on with the
                 ' configuration write and 111, whose reply enables this timer again.
@@ -180,15 +165,13 @@ Public Class NewDevice
                 k(0) = &H30
                 k(1) = 0
                 k(2) = &HC0
-                sm.Com = 83
-                sm.Len = 51
-                sm.dataBuffer = k
+                com = 83
                 Status = 19
                 SecondaryStatus = 20
-                ProgressForm.Label1.Text = "Init device " & sm.Adr & "... please wait"
+                ProgressForm.Label1.Text = "Init device " & r(0)("Address") & "... please wait"
         End Select
         CommLog.AddNormalString("-> " & ProgressForm.Label1.Text, Color.Blue)
-        SerialManager.SendSerialMessage(sm, 5000)
+        SendCommand(r(0)("Address"), com, k)
     End Sub
 
     ''' <summary>
@@ -198,12 +181,7 @@ Public Class NewDevice
     Private Sub NewDevice_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         TimerCheck.Enabled = False
         If networkLeft = True Then
-            Dim sm As New SerialPortManagerControl.MessageFromPC
-            sm.Adr = 0
-            sm.Com = 110
-            sm.Len = 3
-            sm.dataBuffer = New Byte() {oldChannel, oldPanID \ 256, oldPanID And 255}
-            SerialManager.SendSerialMessage(sm, 5000)
+            SendCommand(0, 110, New Byte() {oldChannel, oldPanID \ 256, oldPanID And 255})
             CommLog.AddNormalString("-> Back to the old network", Color.Blue)
             Status = 4
             SecondaryStatus = 17

@@ -10,6 +10,18 @@ Module Serial
     Public WithEvents SerialManager As SerialPortManagerControl
 
     ''' <summary>
+    ''' Sends one command through the manager; Len is the length of data (Nothing sends none).
+    ''' </summary>
+    Public Sub SendCommand(ByVal adr As Integer, ByVal com As Integer, ByVal data() As Byte, Optional ByVal timeout As Integer = 5000)
+        Dim sm As New SerialPortManagerControl.MessageFromPC
+        sm.Adr = adr
+        sm.Com = com
+        If data IsNot Nothing Then sm.Len = data.Length
+        sm.dataBuffer = data
+        SerialManager.SendSerialMessage(sm, timeout)
+    End Sub
+
+    ''' <summary>
     ''' Handles every frame from the sniffer. Com 36 error frames and the Timeout flag are dealt
     ''' with first. Everything else is dispatched on Status, the operation that is waiting for a
     ''' reply. A reply whose Com does not match what that operation expects is ignored.
