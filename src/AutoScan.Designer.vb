@@ -45,7 +45,7 @@ Partial Class AutoScan
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(320, 30)
         Me.Label1.TabIndex = 1
-        Me.Label1.Text = "Press Start: every channel is measured and a network is created on the quietest one"
+        Me.Label1.Text = "Press Start: channels 12 to 26 are measured and a network is created on the quietest one"
         '
         'ProgressBar1
         '

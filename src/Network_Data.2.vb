@@ -314,9 +314,6 @@ Partial Public Class Network_Data
 
         ' Only the first match is used, so an address must appear on one node only.
         nodeData = CType(NodoCentrale(0).Tag, NodeInfo)
-        ' Marks the row as taken out of the tree. Button5_Click clears this flag when a search
-        ' starts.
-        Router.Tables("Device").Rows(RowIndex).Item("Modificato") = "<"
         'Interroga la tipologia di node oggetto delle operazioni di drag and drop
         If nodeData.Type = 0 Then
             selNode = NodoCentrale(0).Parent
@@ -325,6 +322,9 @@ Partial Public Class Network_Data
             If selNode.Nodes.Count = 1 Then
                 TreeView1.Nodes.Remove(NodoCentrale(0))
                 TreeView1.Nodes.Remove(selNode)
+                ' Marks the row as taken out of the tree. Button5_Click clears this flag when a
+                ' search starts.
+                Router.Tables("Device").Rows(RowIndex).Item("Modificato") = "<"
 
                 'Rimuove il node trovato
                 'Rende selezionabile la device che non appartiene allo tree
@@ -341,6 +341,7 @@ Partial Public Class Network_Data
         End If
         ' A slave sits in its zone's collection, not in the tree's root one, so it removes itself.
         NodoCentrale(0).Remove() : Me.Data1.Rows(RowIndex).DefaultCellStyle.BackColor = Color.White
+        Router.Tables("Device").Rows(RowIndex).Item("Modificato") = "<"
 
         If TreeView1.Nodes.Count = 0 Then : Me.Button7.Enabled = False
         Else : Me.Button7.Enabled = True

@@ -155,9 +155,11 @@ Partial Public Class Network_Data
             TimerWrite.Enabled = False
             Exit Sub
         End If
-        ' Nothing is left to write, so both timers stop and the status returns to idle.
+        ' Nothing is left to write, so both timers stop, the status returns to idle and
+        ' TimerChange works the pending state out again from what the devices now hold.
         TimerLamp.Enabled = False
         TimerWrite.Enabled = False
+        TimerChange.Enabled = True
         Status = 0
         SecondaryStatus = 0
         Label3.Text = "Data ready"

@@ -81,9 +81,6 @@ Public Class NewDevice
         stepSent = ""
         Status = 0
         SecondaryStatus = 0
-        ProgressForm.MdiParent = MainForm
-        ProgressForm.Show()
-        ProgressForm.BringToFront()
         TimerCheck.Enabled = True
     End Sub
 

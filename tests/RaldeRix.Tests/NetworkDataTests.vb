@@ -307,6 +307,7 @@ Public Class NetworkDataTests
         OpenAndSearch()
         BuildZone()
         UpdateNetwork()
+        Assert.True(fx.WaitFor(Function() Not Column("Modificato").Contains("*") AndAlso Not F.Network_Data.TimerLamp.Enabled))
         Assert.Equal("1=Master;2=Slave;3=Slave;4=Master;5=Slave;6=Master;7=Router;", Column("TYPE"))
         Assert.Equal("Zone C|Zone C|6|2|1", String.Join("|", Dev(6).GetText(1), Dev(2).GetText(1), Dev(2).MasterAddress, Dev(6).Memory(&H84), Dev(6).Topology))
         fx.Ui(Sub() F.Network_Data.Button5.PerformClick())
@@ -335,6 +336,7 @@ Public Class NetworkDataTests
         fx.Ui(Sub() F.Network_Data.BeginInvoke(New MethodInvoker(Sub() Drop(F.Network_Data.Data1, "1"))))
         fx.AnswerMsgBox("You must remove all Slave before remove the Master")
         Assert.Equal(Found, TreeText())
+        Assert.Equal("", Cell(1, "Modificato"))
         ' A zone holds 11 nodes: its master and ten slaves.
         Dim over As Func(Of TreeNode, DragDropEffects) =
             Function(t)
@@ -356,6 +358,25 @@ Public Class NetworkDataTests
                                       Return s & "," & Node(1).Parent.Nodes.Count & ":" & over(Node(2)).ToString() & "," & over(Node(1).Parent).ToString()
                                   End Function)
         Assert.Equal("10:Move,11:None,None", got)
+    End Sub
+
+    <Fact>
+    Public Sub StructurePrintGoesOnASecondPageAfterSixtyLines()
+        OpenAndSearch()
+        Dim pages As Func(Of Integer) = Function() fx.Ui(Function()
+                                                             Dim n As RaldeRix.Network_Data = F.Network_Data
+                                                             n.Printer = New Printing.PrintDocument With {.PrintController = New Printing.PreviewPrintController}
+                                                             n.Printer.Print()
+                                                             Return CType(n.Printer.PrintController, Printing.PreviewPrintController).GetPreviewPageInfo().Length
+                                                         End Function)
+        Assert.Equal(1, pages())
+        ' The search's 8 lines and 60 more zones.
+        fx.Ui(Sub()
+                  For z As Integer = 1 To 60
+                      F.Network_Data.TreeView1.Nodes.Add(New TreeNode("Idronic Zone: Z") With {.Tag = New RaldeRix.NodeInfo With {.Type = 2, .IdronicZonename = "Z"}})
+                  Next
+              End Sub)
+        Assert.Equal(2, pages())
     End Sub
 
     <Fact>

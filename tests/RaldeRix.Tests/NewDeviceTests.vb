@@ -146,6 +146,7 @@ Public Class NewDeviceTests
         Dim before = fx.Link.Received.Count
         fx.Ui(Sub() App.NewDevice.Button3.PerformClick())
         Assert.True(fx.WaitFor(Function() Not App.NewDevice.Visible))
+        Assert.False(fx.Ui(Function() App.ProgressForm.Visible))
         SyncLock fx.Link.Received
             Assert.True(fx.Link.Received.Skip(before).All(Function(b) b(0) = 0))
         End SyncLock
