@@ -22,6 +22,8 @@ Public Class SerialPortManagerControl
     Dim lasttimeout As Integer
 
     Private WithEvents Comm As IO.Ports.SerialPort
+    ' Mono's reader thread for the port (see StartAtSerialPorts).
+    Private reader As Thread
     ''' <summary>
     ''' Holds one received frame. The header uses indexes 0 to 7, so a frame ends at index Len + 9.
     ''' </summary>
@@ -150,10 +152,12 @@ Public Class SerialPortManagerControl
 
             Me.Comm.PortName = PortName
             Me.Comm.BaudRate = 38400
+            ' The reader of a port closed just before must end first, or two would share the frames.
+            If reader IsNot Nothing Then reader.Join()
             Me.Comm.Open()
             ' Mono's SerialPort never raises DataReceived, so there a reader thread hands the bytes on.
             If Type.GetType("Mono.Runtime") IsNot Nothing Then
-                Dim reader As New Thread(AddressOf ReadWhileOpen)
+                reader = New Thread(AddressOf ReadWhileOpen)
                 reader.IsBackground = True
                 reader.Start()
             End If

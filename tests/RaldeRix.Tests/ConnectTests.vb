@@ -1,10 +1,15 @@
 <Collection("Program")>
 Public Class ConnectTests
+    Implements IDisposable
     Private ReadOnly f As ProgramFixture
 
     Public Sub New(ByVal fixture As ProgramFixture)
         f = fixture
         f.ResetProgram()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        f.AssertNothingLeft()
     End Sub
 
     ''' <summary>Runs a click that opens a modal box without waiting for it.</summary>

@@ -2,12 +2,17 @@
 ' Expected values are taken from the stand-in's model, so other tests' writes do not matter.
 <Collection("Program")>
 Public Class DeviceDataTests
+    Implements IDisposable
     Private ReadOnly fx As ProgramFixture
 
     Public Sub New(f As ProgramFixture)
         fx = f
         fx.ResetProgram()
         fx.Connect()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        fx.AssertNothingLeft()
     End Sub
 
     Private Function Dev() As Sniffer.RadioDevice

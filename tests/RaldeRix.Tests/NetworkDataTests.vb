@@ -2,6 +2,7 @@
 ' slaves 2, 3 and 5, plain router 6, silent device 7.
 <Collection("Program")>
 Public Class NetworkDataTests
+    Implements IDisposable
     Private ReadOnly fx As ProgramFixture
 
     ' The program's default form instances (use on its UI thread only).
@@ -13,6 +14,10 @@ Public Class NetworkDataTests
 
     Public Sub New(f As ProgramFixture)
         fx = f
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        fx.AssertNothingLeft()
     End Sub
 
     ' Opens the window as Serial Case 4/5 does and runs Start Search to its end.

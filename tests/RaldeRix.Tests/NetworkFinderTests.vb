@@ -1,5 +1,6 @@
 <Collection("Program")>
 Public Class NetworkFinderTests
+    Implements IDisposable
     Private ReadOnly f As ProgramFixture
 
     Public Sub New(ByVal fixture As ProgramFixture)
@@ -7,6 +8,10 @@ Public Class NetworkFinderTests
         f.ResetProgram()
         f.ResetModel()
         f.Connect()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        f.AssertNothingLeft()
     End Sub
 
     Private Sub Later(ByVal a As Action)

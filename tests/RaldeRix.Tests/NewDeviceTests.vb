@@ -18,6 +18,7 @@ Public Class NewDeviceTests
         fx.ResetProgram()
         Threading.Thread.Sleep(500)
         fx.Disconnect()
+        fx.AssertNothingLeft()
     End Sub
 
     ' Network_Data open on the main network, New Node clicked, the service network set.

@@ -12,6 +12,7 @@ Public Class ProgramFixture
     Private standInPort As IO.FileStream
     Private socat As Process
     Private mainForm As Form
+    Private programThread As Thread
 
     Public Sub New()
         Dim n As Integer = 80
@@ -28,10 +29,10 @@ Public Class ProgramFixture
         Loop
         ResetModel()
 
-        Dim ui As New Thread(Sub() RaldeRix.My.MyProject.Application.Run(New String() {}))
-        ui.SetApartmentState(ApartmentState.STA)
-        ui.IsBackground = True
-        ui.Start()
+        programThread = New Thread(Sub() RaldeRix.My.MyProject.Application.Run(New String() {}))
+        programThread.SetApartmentState(ApartmentState.STA)
+        programThread.IsBackground = True
+        programThread.Start()
         waited = 0
         Do Until mainForm IsNot Nothing Or waited > 400
             Thread.Sleep(50) : waited += 1
@@ -85,15 +86,50 @@ Public Class ProgramFixture
                                 box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.GetType().Name = "MessageBoxForm" And x.Visible)
                                 Return box IsNot Nothing
                             End Function, timeoutMs), "no message box appeared (expected: " & contains & ")")
-        text = Ui(Function() CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
+        text = Ui(Function() BoxText(box))
         ' An answer given while the box is still starting its modal loop is lost, so it is repeated.
         Dim tries As Integer = 0
         Do
             Ui(Sub() If box.Visible Then box.DialogResult = result)
             tries += 1
         Loop Until WaitFor(Function() Not box.Visible, 500) Or tries > 20
+        Assert.False(Ui(Function() box.Visible), "the message box stayed open: " & text)
         Assert.Contains(contains, text)
         Return text
+    End Function
+
+    Private Shared Function BoxText(ByVal box As Form) As String
+        Return CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
+    End Function
+
+    ''' <summary>
+    ''' Ends a test: waits for the reply still awaited, then fails the test if it left a message
+    ''' box open. The boxes are closed first, so the tests after it do not meet them.
+    ''' </summary>
+    Public Sub AssertNothingLeft()
+        Dim pending As Timers.Timer = CType(GetType(RaldeRix.SerialPortManagerControl).GetField("timer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(RaldeRix.Serial.SerialManager), Timers.Timer)
+        WaitFor(Function() Not pending.Enabled, 20000)
+        Thread.Sleep(300)
+        Dim left As String = CloseBoxes()
+        Assert.True(left = "", "message box left open: " & left)
+    End Sub
+
+    ' Answers every message box, nested ones too, until none is left; returns their texts.
+    Private Function CloseBoxes() As String
+        Dim closed As New Dictionary(Of Form, String)
+        Dim until As Date = Now.AddSeconds(30)
+        Do
+            Dim open As List(Of Form) = Ui(Function() Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm" And x.Visible).ToList())
+            If open.Count = 0 Then Exit Do
+            For Each box As Form In open
+                Ui(Sub()
+                       closed(box) = BoxText(box)
+                       box.DialogResult = DialogResult.Cancel
+                   End Sub)
+            Next
+            Thread.Sleep(200)
+        Loop While Now < until
+        Return String.Join(" | ", closed.Values)
     End Function
 
     ''' <summary>Connects through Connect_Form as a user does, if not connected yet.</summary>
@@ -124,7 +160,17 @@ Public Class ProgramFixture
            End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Closes the boxes a failed test left open and ends the program's UI thread, which would
+    ''' otherwise keep the run from ending.
+    ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
+        Try
+            CloseBoxes()
+            Ui(Sub() Application.Exit())
+            programThread.Join(10000)
+        Catch
+        End Try
         Try
             Process.Start("kill", CStr(socat.Id)).WaitForExit()
         Catch

@@ -1,9 +1,14 @@
 <Collection("Program")>
 Public Class StartTests
+    Implements IDisposable
     Private ReadOnly f As ProgramFixture
 
     Public Sub New(ByVal fixture As ProgramFixture)
         f = fixture
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        f.AssertNothingLeft()
     End Sub
 
     <Fact>
