@@ -410,9 +410,12 @@ Public Class NetworkDataTests
                   F.Network_Data.TreeView1.SelectedNode = Node(2)
                   F.Network_Data.menu_3.PerformClick()
               End Sub)
+        ' Each reply is awaited before the next command: the program handles one at a time.
         Assert.True(fx.WaitFor(Function() d.Buzzer))
+        fx.WaitForReply()
         fx.Ui(Sub() F.Network_Data.menu_5.PerformClick())
         Assert.True(fx.WaitFor(Function() Not d.Buzzer))
+        fx.WaitForReply()
         fx.Ui(Sub() F.Network_Data.menu_2.PerformClick())
         fx.AnswerMsgBox("Router Reset ok!")
         Assert.Equal(resets + 1, d.ResetCounter)

@@ -103,13 +103,21 @@ Public Class ProgramFixture
     End Function
 
     ''' <summary>
+    ''' Waits, as a user does before the next command, until the reply the program awaits (or its
+    ''' timeout) has come; the next call on the program's thread runs after its handling.
+    ''' </summary>
+    Public Sub WaitForReply()
+        Dim pending As Timers.Timer = CType(GetType(RaldeRix.SerialPortManagerControl).GetField("timer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(RaldeRix.Serial.SerialManager), Timers.Timer)
+        WaitFor(Function() Not pending.Enabled, 20000)
+        Thread.Sleep(300)
+    End Sub
+
+    ''' <summary>
     ''' Ends a test: waits for the reply still awaited, then fails the test if it left a message
     ''' box open. The boxes are closed first, so the tests after it do not meet them.
     ''' </summary>
     Public Sub AssertNothingLeft()
-        Dim pending As Timers.Timer = CType(GetType(RaldeRix.SerialPortManagerControl).GetField("timer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(RaldeRix.Serial.SerialManager), Timers.Timer)
-        WaitFor(Function() Not pending.Enabled, 20000)
-        Thread.Sleep(300)
+        WaitForReply()
         Dim left As String = CloseBoxes()
         Assert.True(left = "", "message box left open: " & left)
     End Sub
