@@ -83,7 +83,7 @@ Public Class ProgramFixture
         Dim box As Form = Nothing
         Dim text As String = Nothing
         Assert.True(WaitFor(Function()
-                                box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.GetType().Name = "MessageBoxForm" And x.Visible)
+                                box = OpenBoxes().FirstOrDefault()
                                 Return box IsNot Nothing
                             End Function, timeoutMs), "no message box appeared (expected: " & contains & ")")
         text = Ui(Function() BoxText(box))
@@ -96,6 +96,11 @@ Public Class ProgramFixture
         Assert.False(Ui(Function() box.Visible), "the message box stayed open: " & text)
         Assert.Contains(contains, text)
         Return text
+    End Function
+
+    ' The message boxes on screen, outermost first (on the program's thread only).
+    Private Shared Function OpenBoxes() As List(Of Form)
+        Return Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm" And x.Visible).ToList()
     End Function
 
     Private Shared Function BoxText(ByVal box As Form) As String
@@ -127,7 +132,7 @@ Public Class ProgramFixture
         Dim closed As New Dictionary(Of Form, String)
         Dim until As Date = Now.AddSeconds(30)
         Do
-            Dim open As List(Of Form) = Ui(Function() Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm" And x.Visible).ToList())
+            Dim open As List(Of Form) = Ui(Function() OpenBoxes())
             If open.Count = 0 Then Exit Do
             For Each box As Form In open
                 Ui(Sub()
