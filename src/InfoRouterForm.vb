@@ -314,6 +314,9 @@ Public Class InfoRouterForm
             MsgBox("No printer available", _
              MsgBoxStyle.Information, "Print error")
         End Try
+        ' The closed preview and its document are released, not left for each click.
+        PrinterPreview.Dispose()
+        Printer.Dispose()
 
     End Sub
 

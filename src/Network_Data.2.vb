@@ -160,6 +160,8 @@ Partial Public Class Network_Data
         Dim addressInfo As String
         addressInfo = e.Data.GetData(DataFormats.Text).ToString()
         Dim addressParts() As String = Split(addressInfo, ",")
+        ' A node dragged from the tree carries only its address and is not added again.
+        If UBound(addressParts) < 4 Then Exit Sub
 
         Dim nuovoNodo As TreeNode
         ' The payload is built in DataGridView1_MouseMove as
@@ -302,6 +304,8 @@ Partial Public Class Network_Data
         TimerChange.Enabled = True
 
         dragBoxFromMouseDown = Rectangle.Empty
+        ' A row dragged from the grid back onto it carries its comma list, not a tree node's address.
+        If InStr(drag, ",") > 0 Then Exit Sub
         For RowIndex = 0 To Router.Tables("Device").Rows.Count - 1
             If Router.Tables("Device").Rows(RowIndex).Item("Address") = drag Then Exit For
         Next
@@ -352,6 +356,7 @@ Partial Public Class Network_Data
     Private Sub ToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim t As TreeNode
         t = TreeView1.SelectedNode
+        If t Is Nothing Then Exit Sub
         ' A selected slave is lifted to its zone so the rename applies to the zone.
         If t.Level > 0 Then t = t.Parent : TreeView1.SelectedNode = t
         Dim s As String

@@ -367,10 +367,12 @@ Partial Public Class Network_Data
                 Router.Tables("Device").Rows(i).Item("Modificato") = ""
             Next i
             ' The terminal variable counts for the whole network travel in row 0. The load handler
-            ' reads them back from the same row.
-            Router.Tables("Device").Rows(0).Item("dignum") = SnifferData.TerminalDigitalVariables
-            Router.Tables("Device").Rows(0).Item("intnum") = SnifferData.TerminalIntegerVariables
-            Router.Tables("Device").Rows(0).Item("ananum") = SnifferData.TerminalAnalogVariables
+            ' reads them back from the same row. An empty table is saved without them.
+            If Router.Tables("Device").Rows.Count > 0 Then
+                Router.Tables("Device").Rows(0).Item("dignum") = SnifferData.TerminalDigitalVariables
+                Router.Tables("Device").Rows(0).Item("intnum") = SnifferData.TerminalIntegerVariables
+                Router.Tables("Device").Rows(0).Item("ananum") = SnifferData.TerminalAnalogVariables
+            End If
             Router.Tables("Device").WriteXml(SaveFileDialog1.FileName)
         End If
     End Sub
@@ -399,10 +401,10 @@ Partial Public Class Network_Data
             TimerChange.Enabled = True
             If Router.Tables("Device").Rows.Count > 0 Then
                 Label4.Text = CStr(Router.Tables("Device").Rows(0).Item("Dominio"))
+                SnifferData.TerminalDigitalVariables = CInt(Router.Tables("Device").Rows(0).Item("dignum"))
+                SnifferData.TerminalIntegerVariables = CInt(Router.Tables("Device").Rows(0).Item("intnum"))
+                SnifferData.TerminalAnalogVariables = CInt(Router.Tables("Device").Rows(0).Item("ananum"))
             End If
-            SnifferData.TerminalDigitalVariables = CInt(Router.Tables("Device").Rows(0).Item("dignum"))
-            SnifferData.TerminalIntegerVariables = CInt(Router.Tables("Device").Rows(0).Item("intnum"))
-            SnifferData.TerminalAnalogVariables = CInt(Router.Tables("Device").Rows(0).Item("ananum"))
         End If
     End Sub
 

@@ -304,10 +304,6 @@ Public Class SerialPortManagerControl
                         Exit Sub
                     End If
 
-                    ' The timer stops before the address and command check, so any frame with a
-                    ' valid checksum cancels the pending timeout.
-                    timer.Enabled = False
-
                     ' Command 36 replies are passed on whatever was last sent. All others must
                     ' match both address and command.
                     If MessageRx.Com <> 36 Then
@@ -319,6 +315,8 @@ Public Class SerialPortManagerControl
                         End If
                     End If
 
+                    ' Only the awaited reply (or a command 36 one) cancels the pending timeout.
+                    timer.Enabled = False
                     RaiseEvent ReceivedPacked(MessageRx, False)
 
                     MessageStarted = False
@@ -341,6 +339,10 @@ Public Class SerialPortManagerControl
             End If
 
         Catch ex As Exception
+            ' The next '{' starts a new frame.
+            MessageStarted = False
+            UseCesIndex = 0
+            UseCes = False
         End Try
 
     End Sub
@@ -426,7 +428,7 @@ Public Class SerialPortManagerControl
 
         ' The copy has messageLenght + 1 elements, ending in a zero byte. SendLastMessage writes
         ' Length - 1 bytes, so exactly the frame is resent.
-        For i = 0 To messageLenght
+        For i = 0 To messageLenght - 1
             m_LastTXBuffer(i) = TXBuffer(i)
         Next
 

@@ -100,8 +100,8 @@ Public Class TerminalData
 
                                     ' Indexes 16 to 26 are shown as "Ad=<high byte>,Al=<low byte>"
                                     ' instead of a number. For example, 773 (&H0305) gives
-                                    ' "Ad=3,Al=5". TimerWrite_Tick sends zero for any value
-                                    ' containing "Ad=".
+                                    ' "Ad=3,Al=5". TimerWrite_Tick sends such a value back as
+                                    ' its two bytes.
                                     If count + 1 >= 16 And count <= 25 Then
 
                                         Dim AddressText As String
@@ -252,10 +252,10 @@ Public Class TerminalData
                         Me.TimerRead.Enabled = False
                         Progress.Value = 0
                         ' k is -1 when the grid showed no rows at the click, and then nothing is
-                        ' restored.
+                        ' restored. A row the new table no longer has is not restored either.
                         If k >= 0 Then
-                            Dati1.FirstDisplayedScrollingRowIndex = k
-                            Dati1.Rows(w).Selected = True
+                            If k < Dati1.RowCount Then Dati1.FirstDisplayedScrollingRowIndex = k
+                            If w < Dati1.RowCount Then Dati1.Rows(w).Selected = True
                         End If
                 End Select
         End Select
@@ -328,8 +328,10 @@ Public Class TerminalData
             For loop1 = 0 To count - 1
                 Dim tmp$ = ListAnalog(loop1).Item("Value")
                 If InStr(tmp, "Ad=") Then
-                    Value(index) = 0
-                    Value(index + 1) = 0
+                    ' "Ad=3,Al=5" goes back as the bytes 3 and 5 it was read from.
+                    Dim AdAl() As String = Split(Mid(tmp, 4), ",Al=")
+                    Value(index) = AdAl(0)
+                    Value(index + 1) = AdAl(1)
                 Else
                     ' Negative values split as two's complement: -2 And &HFF00 gives &HFF00, so
                     ' the bytes are 255 and 254.
@@ -516,7 +518,7 @@ Public Class TerminalData
         g.DrawString(Now.Date, fontheader1, Brushes.Black, startX, StartY)
         Dim i, count As Integer
         g.DrawString("RaldeRix - " & Me.Text, fontheader1, Brushes.Black, startX, StartY + Line)
-        g.DrawString("Page " & page + 1 & " of 2", fontheader1, Brushes.BlueViolet, startX + 400, StartY + Line)
+        g.DrawString("Page " & page + 1 & " of " & Math.Max(1, Math.Ceiling(Dati.Tables("Device").Rows.Count / 65)), fontheader1, Brushes.BlueViolet, startX + 400, StartY + Line)
 
         g.DrawString("Parameter Name", FontBold, Brushes.Blue, startX, StartY + Line * 4)
         g.DrawString("Type", FontBold, Brushes.Blue, startX + 200, StartY + Line * 4)

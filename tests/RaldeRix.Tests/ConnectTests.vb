@@ -63,6 +63,8 @@ Public Class ConnectTests
                      App.Start_Point.Button2.PerformClick()
                      App.CreateNet.Button1.PerformClick()
                  End Sub)
+            ' a frame from another device does not stand for the awaited reply
+            f.Inject(New Sniffer.SnifferReply With {.Adr = 5, .Com = 76, .Data = New Byte() {1}})
             f.AnswerMsgBox("Sniffer Timeout", timeoutMs:=10000)
             Assert.True(f.WaitFor(Function() App.Connect_Form.btn_Connect.Enabled, 3000))
             f.Ui(Sub()

@@ -96,12 +96,24 @@ Public Class DeviceDataTests
                   Assert.Equal("Ad=" & (an17 >> 8) & ",Al=" & (an17 And 255), Cell(t, "Type = 'An' AND Index = '17'", "Value"))
                   Assert.Equal(CStr(d.GetAnalog(15)), Cell(t, "Type = 'An' AND Index = '15'", "Value"))
               End Sub)
+        ' a new read with fewer variables, from the last row scrolled into view
+        fx.Ui(Sub()
+                  Dim g As DataGridView = App.TerminalData.Dati1
+                  g.Rows(g.RowCount - 1).Selected = True
+                  g.FirstDisplayedScrollingRowIndex = g.RowCount - 1
+                  RaldeRix.SnifferData.TerminalIntegerVariables = 0
+                  RaldeRix.SnifferData.TerminalDigitalVariables = 0
+                  App.TerminalData.Button1.PerformClick()
+              End Sub)
+        WaitRead()
+        Assert.Equal(d.TerminalAnalogs, fx.Ui(Function() App.TerminalData.Dati1.RowCount))
     End Sub
 
     <Fact>
     Public Sub WrittenTerminalValuesAreReadBack()
         Dim d As Sniffer.RadioDevice = Dev()
         d.Memory(800 + 2 * 15 + 1) = 7 ' An16, an "Ad=" row, is not zero on the device
+        Dim an16 As Integer = d.GetAnalog(16)
         Dim dig13 As Integer = d.GetDigital(13)
         Dim t As DataTable = OpenTerminal()
         fx.Ui(Sub()
@@ -113,13 +125,12 @@ Public Class DeviceDataTests
         ClickConfirmed(Function() App.TerminalData.Button3)
         Assert.True(fx.WaitFor(Function() RaldeRix.Status = 0 AndAlso Not App.TerminalData.TimerWrite.Enabled AndAlso
                                           t.Select("write = ''").Length = 0, 20000))
-        ' the device now holds the values; the "Ad=" rows went out as zero
+        ' the device now holds the values; the "Ad=" rows went out as they were read
         Assert.Equal(-2, d.GetAnalog(2))
         Assert.Equal(1234, d.GetInteger(4))
         Assert.Equal(1, d.GetDigital(12))
         Assert.Equal(0, d.GetDigital(1))
-        Assert.Equal(0, d.GetAnalog(16))
-        Assert.Equal(0, d.GetAnalog(20))
+        Assert.Equal(an16, d.GetAnalog(16))
         ' digital variables past the reported count are left alone
         Assert.Equal(dig13, d.GetDigital(13))
         fx.Ui(Sub() App.TerminalData.Button1.PerformClick())
@@ -127,7 +138,7 @@ Public Class DeviceDataTests
         fx.Ui(Sub()
                   Assert.Equal("-2", Cell(t, "Type = 'An' AND Index = '2'", "Value"))
                   Assert.Equal("1234", Cell(t, "Type = 'Int' AND Index = '4'", "Value"))
-                  Assert.Equal("Ad=0,Al=0", Cell(t, "Type = 'An' AND Index = '16'", "Value"))
+                  Assert.Equal("Ad=" & (an16 >> 8) & ",Al=7", Cell(t, "Type = 'An' AND Index = '16'", "Value"))
               End Sub)
     End Sub
 

@@ -342,6 +342,12 @@ Public Class NetworkDataTests
         fx.AnswerMsgBox("You must remove all Slave before remove the Master")
         Assert.Equal(Found, TreeText())
         Assert.Equal("", Cell(1, "Modificato"))
+        ' A row dropped back on the grid, or a node back on the tree, changes nothing.
+        fx.Ui(Sub()
+                  Drop(F.Network_Data.Data1, Payload(6))
+                  Drop(F.Network_Data.TreeView1, "2")
+              End Sub)
+        Assert.Equal(Found, TreeText())
         ' A zone holds 11 nodes: its master and ten slaves.
         Dim over As Func(Of TreeNode, DragDropEffects) =
             Function(t)

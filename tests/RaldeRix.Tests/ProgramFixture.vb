@@ -145,6 +145,13 @@ Public Class ProgramFixture
         Return String.Join(" | ", closed.Values)
     End Function
 
+    ''' <summary>Writes a frame to the program as the sniffer does, unasked.</summary>
+    Public Sub Inject(ByVal frame As Sniffer.SnifferReply)
+        Dim b() As Byte = frame.ToFrame()
+        standInPort.Write(b, 0, b.Length)
+        standInPort.Flush()
+    End Sub
+
     ''' <summary>Connects through Connect_Form as a user does, if not connected yet.</summary>
     Public Sub Connect()
         If Ui(Function() RaldeRix.Serial.SerialManager.SerialPortIsOpen) Then Exit Sub
