@@ -3,7 +3,8 @@ Public Class AutoScan
     Public channelToTest As Integer
 
     ''' <summary>
-    ''' Dissociates the sniffer (Status 3/30); Serial Case 3 then starts Timer1.
+    ''' Dissociates the sniffer (DISSOCIAZIONE_IN_CORSO, then CHANNEL_SCAN_REQUEST); Serial.vb then
+    ''' starts Timer1.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ListBox1.Items.Clear()
@@ -12,15 +13,16 @@ Public Class AutoScan
         Button1.Enabled = False
         Label1.Text = "Dissociate sniffer..."
 
-        Status = 3
-        SecondaryStatus = 30
+        Status = SystemStatus.DISSOCIAZIONE_IN_CORSO
+        SecondaryStatus = SystemStatus.CHANNEL_SCAN_REQUEST
         CommLog.AddNormalString("-> Dissociate sniffer", Color.Blue)
-        SendCommand(0, 99, Nothing)
+        SendCommand(0, Command.COMMAND_Dissociate, Nothing)
     End Sub
 
     ''' <summary>
-    ''' Measures channels 12 to 26 one a tick (49, Serial Case 30 stores the value and moves
-    ''' channelToTest on), then creates a network on the quietest channel (Status 4/5).
+    ''' Measures channels 12 to 26 one a tick (49, Serial.vb's CHANNEL_SCAN_REQUEST stores the value and moves
+    ''' channelToTest on), then creates a network on the quietest channel (RICHIESTA_ASSOCIAZIONE,
+    ''' then AGGIORNA_INFO_SNIFFER).
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Dim i As Integer
@@ -33,10 +35,10 @@ Public Class AutoScan
         End If
 
         If channelToTest <= 26 Then
-            Status = 30
-            SecondaryStatus = 0
+            Status = SystemStatus.CHANNEL_SCAN_REQUEST
+            SecondaryStatus = SystemStatus.IDLE
             Label1.Text = "Measure channel " & channelToTest & "..."
-            SendCommand(0, 49, New Byte() {channelToTest})
+            SendCommand(0, Command.COMMAND_Channel_Scan, New Byte() {channelToTest})
             Exit Sub
         End If
 
@@ -48,9 +50,9 @@ Public Class AutoScan
         Dim panID As Integer = New Random().Next(1, &HFFFF)
 
         Label1.Text = "Create network on channel " & (best + 12) & ", PanID 0x" & Hex(panID)
-        Status = 4
-        SecondaryStatus = 5
+        Status = SystemStatus.RICHIESTA_ASSOCIAZIONE
+        SecondaryStatus = SystemStatus.AGGIORNA_INFO_SNIFFER
         CommLog.AddNormalString("-> " & Label1.Text, Color.Blue)
-        SendCommand(0, 110, New Byte() {best + 12, panID \ 256, panID And 255})
+        SendCommand(0, Command.COMMAND_Associate, New Byte() {best + 12, panID \ 256, panID And 255})
     End Sub
 End Class

@@ -22,14 +22,14 @@ Public Class Connect_Form
         'watch the port from now on: a sniffer timeout closes it
         Timer1.Enabled = True
 
-        'ask the sniffer for its status: Case 1 handles the reply
+        'ask the sniffer for its status: Serial.vb's ATTESA_CONNESSIONE handles the reply
         '********************************************************
         MainForm.Cursor = Cursors.WaitCursor
         MainForm.status_Stato.Text = "Connecting..."
-        Status = 1
-        SecondaryStatus = 0
+        Status = SystemStatus.ATTESA_CONNESSIONE
+        SecondaryStatus = SystemStatus.IDLE
         CommLog.AddNormalString("-> Sniffer status request on " & ListBox1.SelectedItem, Color.Blue)
-        SendCommand(0, 33, Nothing)
+        SendCommand(0, Command.COMMAND_InfoMicroRadio, Nothing)
     End Sub
 
     Private Sub btn_Disconnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Disconnect.Click
@@ -58,8 +58,8 @@ Public Class Connect_Form
     ''' </summary>
     Private Sub ResetConnection()
         Timer1.Enabled = False
-        Status = 0
-        SecondaryStatus = 0
+        Status = SystemStatus.IDLE
+        SecondaryStatus = SystemStatus.IDLE
         MainForm.Cursor = Cursors.Arrow
 
         btn_Connect.Enabled = True

@@ -14,7 +14,7 @@ Public Class DataForm
         SourceDataForm = Me
 
         RequestMsg.Adr = DeviceAddress
-        RequestMsg.Com = 76 '"L"c
+        RequestMsg.Com = Command.COMMAND_Read_Sequential_Data '"L"c
         ReDim data(2)
         RequestMsg.Len = 3
         data(0) = bytetoread
@@ -22,8 +22,8 @@ Public Class DataForm
         data(2) = CInt(StartBlockAddress And &HFF&)
         RequestMsg.dataBuffer = data
         Serial.SerialManager.SendSerialMessage(RequestMsg, 5000)
-        Status = 23
-        SecondaryStatus = 0
+        Status = SystemStatus.RICHIESTA_DATI_DEVICE
+        SecondaryStatus = SystemStatus.IDLE
     End Sub
 
     Private Sub AddRow(ByVal Index As Integer, ByVal Description As String, ByVal Value As Object)
@@ -107,19 +107,19 @@ Public Class DataForm
             End Try
             Value(1) = CInt((Address And &HFF00&) / &H100&)
             Value(2) = CInt(Address And &HFF&)
-            Msg.Com = 83 '"S"c
+            Msg.Com = Command.COMMAND_Write_Sequential_Data '"S"c
             Msg.Adr = DeviceAddress
             Msg.dataBuffer = Value
             Msg.Len = Value.Length
             Serial.SerialManager.SendSerialMessage(Msg, 5000)
-            Status = 24
-            SecondaryStatus = 0
+            Status = SystemStatus.SCRITTURA_DATI_DEVICE
+            SecondaryStatus = SystemStatus.IDLE
             Exit Sub
         End If
 
         ' Reached only when no pending rows remain; ends the write.
-        Status = 0
-        SecondaryStatus = 0
+        Status = SystemStatus.IDLE
+        SecondaryStatus = SystemStatus.IDLE
         Progress.Value = 0
         Dati.Tables("Device").AcceptChanges()
         Label1.Text = "Device " & DeviceAddress & ": data written"

@@ -9,7 +9,7 @@ Public Class FirmwareUpgrade
         Dim NewMex As SerialPortManagerControl.MessageFromPC
 
         NewMex.Adr = destination.Text
-        NewMex.Com = 99
+        NewMex.Com = Command.COMMAND_Trig_Command
 
         ' The payload is four bytes and Len must match. Only the first byte differs from the
         ' message Timer1_Tick sends.
@@ -22,9 +22,9 @@ Public Class FirmwareUpgrade
         NewMex.dataBuffer = Ricevuto
         Serial.SerialManager.SendSerialMessage(NewMex, 5000)
 
-        ' Timer1_Tick sets Status 22 after its own send.
-        Status = 21
-        SecondaryStatus = 0
+        ' Timer1_Tick sets RICHIESTA_BOOT_CLONE after its own send.
+        Status = SystemStatus.RICHIESTA_BOOT_NORMAL
+        SecondaryStatus = SystemStatus.IDLE
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
@@ -36,7 +36,7 @@ Public Class FirmwareUpgrade
         Timer1.Enabled = False
 
         NewMex.Adr = source.Text
-        NewMex.Com = 99
+        NewMex.Com = Command.COMMAND_Trig_Command
 
         ReDim Ricevuto(3)
         Ricevuto(0) = &HBA
@@ -47,8 +47,8 @@ Public Class FirmwareUpgrade
         NewMex.dataBuffer = Ricevuto
         Serial.SerialManager.SendSerialMessage(NewMex, 5000)
 
-        Status = 22
-        SecondaryStatus = 0
+        Status = SystemStatus.RICHIESTA_BOOT_CLONE
+        SecondaryStatus = SystemStatus.IDLE
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click

@@ -29,7 +29,7 @@ Public Class InfoRouterForm
         Inviomessaggio.Adr = DeviceAddress
         ' Command 4C with the three-byte payload 34 00 00. Len must match the length of the
         ' buffer.
-        Inviomessaggio.Com = &H4C
+        Inviomessaggio.Com = Command.COMMAND_Read_Sequential_Data
         ReDim messaggio(2)
         Inviomessaggio.Len = 3
         messaggio(0) = &H34
@@ -39,8 +39,8 @@ Public Class InfoRouterForm
         Serial.SerialManager.SendSerialMessage(Inviomessaggio, 5000)
 
         ' The form is marked as waiting for a reply right after sending.
-        Public_Data.Status = MainStatus.WaitingResp
-        Public_Data.SecondaryStatus = AckStatus.None
+        Public_Data.Status = SystemStatus.RICHIESTA_INFO_ROUTER
+        Public_Data.SecondaryStatus = SystemStatus.IDLE
     End Sub
 
     ''' <summary>

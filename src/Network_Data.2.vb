@@ -239,14 +239,14 @@ Partial Public Class Network_Data
             NodePArent = hit.Node.Parent
             ' A zone's children are its master plus its slaves. At 11 children (1 master + 10
             ' slaves) the zone takes no more drops.
-            If (NodePArent.Nodes.Count) >= 11 Then
+            If (NodePArent.Nodes.Count) >= MAX_IDRONIC_CHILD_DEVICE_NUMBER Then
                 e.Effect = DragDropEffects.None
             Else : e.Effect = DragDropEffects.Move
             End If
         Else
             ' Over a zone node the limit is the same 11 children. Below that, the effect stays as
             ' Tree_DragEnter set it.
-            If hit.Node.Nodes.Count >= 11 And hit.Node.Level = 0 Then
+            If hit.Node.Nodes.Count >= MAX_IDRONIC_CHILD_DEVICE_NUMBER And hit.Node.Level = 0 Then
                 e.Effect = DragDropEffects.None
             End If
         End If

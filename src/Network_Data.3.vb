@@ -26,7 +26,7 @@ Partial Public Class Network_Data
             ProgressForm.Label1.Text = "Write String to device " & colorMatchingRows(0).Item("Address") & "... please wait"
             CommLog.AddNormalString("-> Write String informations to device " & colorMatchingRows(0).Item("Address"), Color.Blue)
             m.Adr = CInt(colorMatchingRows(0).Item("Address"))
-            m.Com = 83
+            m.Com = Command.COMMAND_Write_Sequential_Data
             m.Len = 51
             ' ReDim with upper bound 51 gives 52 bytes, indices 0 to 51. The three text fields
             ' fill bytes 3 to 50, so byte 51 stays zero.
@@ -67,10 +67,10 @@ Partial Public Class Network_Data
             End While
             m.dataBuffer = dataBuffer
             Serial.SerialManager.SendSerialMessage(m, 5000)
-            ' Status 15 and the stopped timer mean a string write is outstanding. This timer sends
+            ' SCRITTURA_STRINGHE_DEVICE and the stopped timer mean a string write is outstanding. This timer sends
             ' nothing more until it is enabled again.
-            Status = 15
-            SecondaryStatus = 0
+            Status = SystemStatus.SCRITTURA_STRINGHE_DEVICE
+            SecondaryStatus = SystemStatus.IDLE
             TimerWrite.Enabled = False
             Exit Sub
         End If
@@ -81,7 +81,7 @@ Partial Public Class Network_Data
             ProgressForm.Label1.Text = "Write Configuration to device " & colorMatchingRows(0).Item("Address") & "... please wait"
             CommLog.AddNormalString("-> Write Configurations informations to device " & colorMatchingRows(0).Item("Address"), Color.Blue)
             m.Adr = CInt(colorMatchingRows(0).Item("Address"))
-            m.Com = 83
+            m.Com = Command.COMMAND_Write_Sequential_Data
             ' Upper bound 37 gives 38 bytes, which matches m.Len. Bytes 18 to 37 hold ten 2-byte
             ' short addresses.
             ReDim dataBuffer(37)
@@ -150,8 +150,8 @@ Partial Public Class Network_Data
             End Try
             m.dataBuffer = dataBuffer
             Serial.SerialManager.SendSerialMessage(m, 5000)
-            Status = 14
-            SecondaryStatus = 0
+            Status = SystemStatus.SCRITTURA_CONFIG_DEVICE
+            SecondaryStatus = SystemStatus.IDLE
             TimerWrite.Enabled = False
             Exit Sub
         End If
@@ -160,8 +160,8 @@ Partial Public Class Network_Data
         TimerLamp.Enabled = False
         TimerWrite.Enabled = False
         TimerChange.Enabled = True
-        Status = 0
-        SecondaryStatus = 0
+        Status = SystemStatus.IDLE
+        SecondaryStatus = SystemStatus.IDLE
         Label3.Text = "Data ready"
         Label3.BackColor = Color.FromName("Control")
         Label3.ForeColor = Color.Black

@@ -17,14 +17,14 @@ Partial Public Class Network_Data
     ''' carries nothing the program reads.
     ''' </summary>
     Private Sub ResetSnifferTable()
-        SendCommand(0, 50, Nothing)
-        Status = 0
-        SecondaryStatus = 0
+        SendCommand(0, Command.COMMAND_Acquisizione_Indirizzi, Nothing)
+        Status = SystemStatus.IDLE
+        SecondaryStatus = SystemStatus.IDLE
     End Sub
 
     ''' <summary>
     ''' Starts a new search: the list and the tree start empty and TimerReadEntry discovers the
-    ''' devices (52, then 51 for each new address, Serial Case 7).
+    ''' devices (52, then 51 for each new address, Serial.vb's RICERCA_ROUTER).
     ''' </summary>
     Public Sub StartSearch()
         Router.Tables("Device").Clear()
@@ -50,19 +50,19 @@ Partial Public Class Network_Data
             TimerReadEntry.Enabled = False
             CommLog.AddNormalString("-> Read devices information", Color.Blue)
             Label3.Text = "Read devices in progress, wait..."
-            Status = 9
-            SecondaryStatus = 0
+            Status = SystemStatus.RECUPERO_INFO_DEVICE
+            SecondaryStatus = SystemStatus.IDLE
             TimerRead.Interval = 100
             TimerRead.Enabled = True
             Exit Sub
         End If
-        SendCommand(0, 52, Nothing)
-        Status = 7
-        SecondaryStatus = 0
+        SendCommand(0, Command.COMMAND_Indirizzi_Disponibili, Nothing)
+        Status = SystemStatus.RICERCA_ROUTER
+        SecondaryStatus = SystemStatus.IDLE
     End Sub
 
     ''' <summary>
-    ''' Reads the next device not yet read (78, Serial Case 9 restarts this timer). A row is marked
+    ''' Reads the next device not yet read (78, Serial.vb's RECUPERO_INFO_DEVICE restarts this timer). A row is marked
     ''' "Read" when it is asked for; three timeouts turn the mark into "Error". With no row left
     ''' the tree is built.
     ''' </summary>
@@ -72,13 +72,13 @@ Partial Public Class Network_Data
         If rows.Length > 0 Then
             rows(0).Item("Status") = "Read"
             CommLog.AddNormalString("-> Read device " & rows(0).Item("Address"), Color.Blue)
-            SendCommand(CInt(rows(0).Item("Address")), 78, Nothing)
-            Status = 9
-            SecondaryStatus = 0
+            SendCommand(CInt(rows(0).Item("Address")), Command.COMMAND_Read_Sequential_BlockData, Nothing)
+            Status = SystemStatus.RECUPERO_INFO_DEVICE
+            SecondaryStatus = SystemStatus.IDLE
             Exit Sub
         End If
-        Status = 0
-        SecondaryStatus = 0
+        Status = SystemStatus.IDLE
+        SecondaryStatus = SystemStatus.IDLE
         TreeView1.Nodes.Clear()
         UpdateTree()
         SearchEnded("Data ready")
@@ -88,8 +88,8 @@ Partial Public Class Network_Data
     Private Sub StopReadData()
         TimerReadEntry.Enabled = False
         TimerRead.Enabled = False
-        Status = 0
-        SecondaryStatus = 0
+        Status = SystemStatus.IDLE
+        SecondaryStatus = SystemStatus.IDLE
         SearchEnded("Ready")
     End Sub
 
@@ -110,8 +110,8 @@ Partial Public Class Network_Data
     End Sub
 
     ''' <summary>
-    ''' Link test: pings the next device not yet tested (33, Serial Case 28 writes Rs2 into Link
-    ''' and restarts this timer; Case 36 marks ?, ??, ??? and then Error).
+    ''' Link test: pings the next device not yet tested (33, Serial.vb's TEST_DEVICE writes Rs2 into Link
+    ''' and restarts this timer; an error frame (36) marks ?, ??, ??? and then Error).
     ''' </summary>
     Private Sub TestTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TestTimer.Tick
         TestTimer.Enabled = False
@@ -119,13 +119,13 @@ Partial Public Class Network_Data
         If rows.Length > 0 Then
             rows(0).Item("Status") = "Link"
             CommLog.AddNormalString("-> Link test device " & rows(0).Item("Address"), Color.Blue)
-            SendCommand(CInt(rows(0).Item("Address")), 33, Nothing)
-            Status = 28
-            SecondaryStatus = 0
+            SendCommand(CInt(rows(0).Item("Address")), Command.COMMAND_InfoMicroRadio, Nothing)
+            Status = SystemStatus.TEST_DEVICE
+            SecondaryStatus = SystemStatus.IDLE
             Exit Sub
         End If
-        Status = 0
-        SecondaryStatus = 0
+        Status = SystemStatus.IDLE
+        SecondaryStatus = SystemStatus.IDLE
         Label3.Text = "Data ready"
         Label3.BackColor = Color.FromName("Control")
     End Sub
@@ -429,7 +429,7 @@ Partial Public Class Network_Data
         CommLog.AddNormalString("-> " & text & " device " & nd.Address, Color.Blue)
         SendCommand(nd.Address, com, data)
         Status = newStatus
-        SecondaryStatus = 0
+        SecondaryStatus = SystemStatus.IDLE
     End Sub
 
     Private Sub menu_1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menu_1.Click
@@ -446,19 +446,19 @@ Partial Public Class Network_Data
     End Sub
 
     Private Sub menu_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menu_2.Click
-        SendToNode(99, New Byte() {&HAA, &H50, &H52, &H43}, 29, "Reset")
+        SendToNode(Command.COMMAND_Trig_Command, New Byte() {&HAA, &H50, &H52, &H43}, SystemStatus.RESET_REQUEST, "Reset")
     End Sub
 
     Private Sub menu_3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menu_3.Click
-        SendToNode(98, New Byte() {1}, 0, "Identify")
+        SendToNode(Command.COMMAND_Buzzer, New Byte() {1}, SystemStatus.IDLE, "Identify")
     End Sub
 
     Private Sub menu_5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menu_5.Click
-        SendToNode(98, New Byte() {0}, 0, "Stop Identify")
+        SendToNode(Command.COMMAND_Buzzer, New Byte() {0}, SystemStatus.IDLE, "Stop Identify")
     End Sub
 
     Private Sub menu_4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menu_4.Click
-        SendToNode(99, New Byte() {}, 0, "Dissociate")
+        SendToNode(Command.COMMAND_Dissociate, New Byte() {}, SystemStatus.IDLE, "Dissociate")
     End Sub
 
     ''' <summary>

@@ -16,31 +16,31 @@ Public Class Network_Finder
         Button1.Enabled = False
 
         'the first tick dissociates the sniffer
-        Status = 3
-        SecondaryStatus = 2
+        Status = SystemStatus.DISSOCIAZIONE_IN_CORSO
+        SecondaryStatus = SystemStatus.RICERCA_RETI
         Timer1.Interval = 100
         Timer1.Enabled = True
     End Sub
 
     ''' <summary>
-    ''' The channel loop: 99 first (Serial Case 3 restarts the timer), then 48 on each channel of
-    ''' AvailableChannel (Serial Case 2 counts ChannelIndex and restarts the timer).
+    ''' The channel loop: 99 first (Serial.vb's DISSOCIAZIONE_IN_CORSO restarts the timer), then 48 on each
+    ''' channel of AvailableChannel (Serial.vb's RICERCA_RETI counts ChannelIndex and restarts the timer).
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Timer1.Enabled = False
 
-        If Status = 3 And SecondaryStatus = 2 Then
+        If Status = SystemStatus.DISSOCIAZIONE_IN_CORSO And SecondaryStatus = SystemStatus.RICERCA_RETI Then
             'dissociate sniffer from its network
             info_message.Text = "Dissociate sniffer..."
             CommLog.AddNormalString("-> Dissociate sniffer", Color.Blue)
-            SendCommand(0, 99, Nothing)
+            SendCommand(0, Command.COMMAND_Dissociate, Nothing)
             Exit Sub
         End If
 
         If ChannelIndex > AvailableChannel.Length - 1 Then
             'all channels done
-            Status = 0
-            SecondaryStatus = 0
+            Status = SystemStatus.IDLE
+            SecondaryStatus = SystemStatus.IDLE
             Button1.Enabled = True
             info_message.Text = "Search is over"
             CommLog.AddNormalString("<- Network search is over", Color.Green)
@@ -48,18 +48,18 @@ Public Class Network_Finder
         End If
 
         'find networks on channel
-        Status = 2
-        SecondaryStatus = 0
+        Status = SystemStatus.RICERCA_RETI
+        SecondaryStatus = SystemStatus.IDLE
         info_message.Text = "Search on channel " & AvailableChannel(ChannelIndex) & "..."
         CommLog.AddNormalString("-> Find networks on channel " & AvailableChannel(ChannelIndex), Color.Blue)
         ' The sniffer scans for 2 ^ (TimeToScan - 6) seconds (4 s for 8), then answers: the reply
         ' timeout is 5 s longer.
-        SendCommand(0, 48, New Byte() {AvailableChannel(ChannelIndex), TimeToScan}, (2 ^ (TimeToScan - 6) + 5) * 1000)
+        SendCommand(0, Command.COMMAND_Find_Network_On_Channel, New Byte() {AvailableChannel(ChannelIndex), TimeToScan}, (2 ^ (TimeToScan - 6) + 5) * 1000)
     End Sub
 
     ''' <summary>
-    ''' Joins the selected network (Status 4/5); with another text than "Connect" the finder
-    ''' chooses the service network for NewDevice (Status 4/6).
+    ''' Joins the selected network (AGGIORNA_INFO_SNIFFER); with another text than "Connect" the finder
+    ''' chooses the service network for NewDevice (CHANGE_SERVICE_NETWORK).
     ''' </summary>
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         If DataGridView1.SelectedRows.Count = 0 Then
@@ -71,13 +71,13 @@ Public Class Network_Finder
         Dim channel As Integer = r("Channel")
         Dim panID As Integer = CInt("&H" & r("PanID"))
 
-        Status = 4
+        Status = SystemStatus.RICHIESTA_ASSOCIAZIONE
         If Button2.Text = "Connect" Then
-            SecondaryStatus = 5
+            SecondaryStatus = SystemStatus.AGGIORNA_INFO_SNIFFER
         Else
-            SecondaryStatus = 6
+            SecondaryStatus = SystemStatus.CHANGE_SERVICE_NETWORK
         End If
         CommLog.AddNormalString("-> Associate sniffer to channel " & channel & " PanID 0x" & r("PanID"), Color.Blue)
-        SendCommand(0, 110, New Byte() {channel, panID \ 256, panID And 255})
+        SendCommand(0, Command.COMMAND_Associate, New Byte() {channel, panID \ 256, panID And 255})
     End Sub
 End Class

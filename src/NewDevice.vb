@@ -1,7 +1,8 @@
 ''' <summary>
-''' Adds new devices to the network: they are searched on the service network (Status 4/16, then
-''' 52/51 with Status 8), each enabled row is initialised and moved to the main network (Status 19
-''' and 18, driven by TimerCheck), then the sniffer goes back to the old network (Status 4/17).
+''' Adds new devices to the network: they are searched on the service network (JUMP_TO_SERVICE_NETWORK,
+''' then 52/51 with RICERCA_ROUTER_NEW), each enabled row is initialised and moved to the main network
+''' (RICHIESTA_INIZIALIZZAZIONE_DEVICE and RICHIESTA_CAMBIO_NETWORK, driven by TimerCheck), then the
+''' sniffer goes back to the old network (JUMP_TO_OLD_NETWORK).
 ''' </summary>
 Public Class NewDevice
     Public serviceChannel As Integer
@@ -34,7 +35,7 @@ Public Class NewDevice
     End Sub
 
     ''' <summary>
-    ''' Opens the network finder in its service mode: its Button2 then sends 110 with Status 4/6 and
+    ''' Opens the network finder in its service mode: its Button2 then sends 110 with CHANGE_SERVICE_NETWORK and
     ''' Serial.vb stores the chosen network in serviceChannel and servicePanID.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -46,29 +47,30 @@ Public Class NewDevice
     End Sub
 
     ''' <summary>
-    ''' Takes the sniffer to the service network (Status 4/16); Serial.vb then calls StartSearch.
+    ''' Takes the sniffer to the service network (JUMP_TO_SERVICE_NETWORK); Serial.vb then calls
+    ''' StartSearch.
     ''' </summary>
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         ShowServiceNetwork()
         networkLeft = True
         Button3.Enabled = False
         Label2.Text = "Jump to service network..."
-        SendCommand(0, 110, New Byte() {serviceChannel, servicePanID \ 256, servicePanID And 255})
+        SendCommand(0, Command.COMMAND_Associate, New Byte() {serviceChannel, servicePanID \ 256, servicePanID And 255})
         CommLog.AddNormalString("-> Jump to service network", Color.Blue)
-        Status = 4
-        SecondaryStatus = 16
+        Status = SystemStatus.RICHIESTA_ASSOCIAZIONE
+        SecondaryStatus = SystemStatus.JUMP_TO_SERVICE_NETWORK
     End Sub
 
     ''' <summary>
     ''' Lists the devices of the network the sniffer is on: TimerCheck asks for the addresses (52
-    ''' with Status 8) until a round adds no row; Serial.vb Case 8 asks 51 for each new one.
+    ''' with RICERCA_ROUTER_NEW) until a round adds no row; Serial.vb then asks 51 for each new one.
     ''' </summary>
     Public Sub StartSearch()
         NewRouter.Tables("Device").Clear()
         lastCount = -1
         Label2.Text = "Search new devices..."
-        Status = 8
-        SecondaryStatus = 0
+        Status = SystemStatus.RICERCA_ROUTER_NEW
+        SecondaryStatus = SystemStatus.IDLE
         TimerCheck.Enabled = True
     End Sub
 
@@ -79,8 +81,8 @@ Public Class NewDevice
         DataGridView1.EndEdit()
         BindingContext(NewRouter, "Device").EndCurrentEdit()
         stepSent = ""
-        Status = 0
-        SecondaryStatus = 0
+        Status = SystemStatus.IDLE
+        SecondaryStatus = SystemStatus.IDLE
         TimerCheck.Enabled = True
     End Sub
 
@@ -89,27 +91,28 @@ Public Class NewDevice
     End Sub
 
     ''' <summary>
-    ''' Search (Status 8): one 52 a tick until a round adds no row. Otherwise the first enabled row
-    ''' not yet moved is made the current row and gets its next step: 83 with Status 19 /
-    ''' SecondaryStatus 20 (Serial.vb goes on with the configuration write and 111), 83 with
-    ''' Status 18 once "selection_received", 99 with Status 18 once "router_initialize_sent". When
+    ''' Search (RICERCA_ROUTER_NEW): one 52 a tick until a round adds no row. Otherwise the first
+    ''' enabled row not yet moved is made the current row and gets its next step: 83 with
+    ''' RICHIESTA_INIZIALIZZAZIONE_DEVICE / RICHIESTA_INIZIALIZZAZIONE_CONFIG (Serial.vb goes on with
+    ''' the configuration write and 111), 83 with RICHIESTA_CAMBIO_NETWORK once "selection_received",
+    ''' 99 with RICHIESTA_CAMBIO_NETWORK once "router_initialize_sent". When
     ''' no enabled row is left the window closes and the sniffer goes back to the old network.
     ''' </summary>
     Private Sub TimerCheck_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerCheck.Tick
         Dim k() As Byte = Nothing, i As Integer, s As String, com As Integer
         Dim r() As DataRow
 
-        If Status = 8 Then
+        If Status = SystemStatus.RICERCA_ROUTER_NEW Then
             If NewRouter.Tables("Device").Rows.Count = lastCount Then
                 TimerCheck.Enabled = False
-                Status = 0
+                Status = SystemStatus.IDLE
                 Label2.Text = "Devices found = " & lastCount
                 Button3.Enabled = lastCount > 0
                 CommLog.AddNormalString("<- Search of new devices ended", Color.Green)
                 Exit Sub
             End If
             lastCount = NewRouter.Tables("Device").Rows.Count
-            SendCommand(0, 52, Nothing, 500)
+            SendCommand(0, Command.COMMAND_Indirizzi_Disponibili, Nothing, 500)
             Exit Sub
         End If
 
@@ -121,7 +124,7 @@ Public Class NewDevice
             Exit Sub
         End If
 
-        ' Serial.vb Case 19 reads the address from the current row.
+        ' Serial.vb's RICHIESTA_INIZIALIZZAZIONE_DEVICE reads the address from the current row.
         i = NewRouter.Tables("Device").Rows.IndexOf(r(0))
         DataGridView1.CurrentCell = DataGridView1.Rows(i).Cells(0)
 
@@ -144,27 +147,28 @@ Public Class NewDevice
                 For i = 0 To Math.Min(s.Length, 16) - 1
                     k(i + 3) = Asc(s.Chars(i))
                 Next
-                com = 83
-                Status = 18
-                SecondaryStatus = 0
+                com = Command.COMMAND_Write_Sequential_Data
+                Status = SystemStatus.RICHIESTA_CAMBIO_NETWORK
+                SecondaryStatus = SystemStatus.IDLE
                 ProgressForm.Label1.Text = "Send router information to device " & r(0)("Address") & "... please wait"
             Case "router_initialize_sent"
                 ' The device moves to the network that 111 gave it.
-                com = 99
-                Status = 18
-                SecondaryStatus = 0
+                com = Command.COMMAND_Trig_Command
+                Status = SystemStatus.RICHIESTA_CAMBIO_NETWORK
+                SecondaryStatus = SystemStatus.IDLE
                 ProgressForm.Label1.Text = "Change network of device " & r(0)("Address") & "... please wait"
             Case Else
-                ' The device's strings at 0xC0 are cleared; Serial.vb Case 19 goes on with the
+                ' The device's strings at 0xC0 are cleared; Serial.vb's RICHIESTA_INIZIALIZZAZIONE_DEVICE goes on
+                ' with the
                 ' configuration write and 111, whose reply enables this timer again.
                 TimerCheck.Enabled = False
                 k = New Byte(50) {}
                 k(0) = &H30
                 k(1) = 0
                 k(2) = &HC0
-                com = 83
-                Status = 19
-                SecondaryStatus = 20
+                com = Command.COMMAND_Write_Sequential_Data
+                Status = SystemStatus.RICHIESTA_INIZIALIZZAZIONE_DEVICE
+                SecondaryStatus = SystemStatus.RICHIESTA_INIZIALIZZAZIONE_CONFIG
                 ProgressForm.Label1.Text = "Init device " & r(0)("Address") & "... please wait"
         End Select
         CommLog.AddNormalString("-> " & ProgressForm.Label1.Text, Color.Blue)
@@ -172,16 +176,16 @@ Public Class NewDevice
     End Sub
 
     ''' <summary>
-    ''' Back to the old network (Status 4/17; a search of it follows when refreshList is set) and
+    ''' Back to the old network (JUMP_TO_OLD_NETWORK; a search of it follows when refreshList is set) and
     ''' Network_Data can be used again.
     ''' </summary>
     Private Sub NewDevice_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         TimerCheck.Enabled = False
         If networkLeft = True Then
-            SendCommand(0, 110, New Byte() {oldChannel, oldPanID \ 256, oldPanID And 255})
+            SendCommand(0, Command.COMMAND_Associate, New Byte() {oldChannel, oldPanID \ 256, oldPanID And 255})
             CommLog.AddNormalString("-> Back to the old network", Color.Blue)
-            Status = 4
-            SecondaryStatus = 17
+            Status = SystemStatus.RICHIESTA_ASSOCIAZIONE
+            SecondaryStatus = SystemStatus.JUMP_TO_OLD_NETWORK
         End If
         Network_Data.Enabled = True
     End Sub

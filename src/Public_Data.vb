@@ -66,12 +66,6 @@ Module Public_Data
 
         CYC
     End Enum
-    Enum MainStatus
-        WaitingResp = SystemStatus.RICHIESTA_INFO_ROUTER
-    End Enum
-    Enum AckStatus
-        None
-    End Enum
     Public Status As Integer
     Public SecondaryStatus As Integer
     Public ChannelIndex As Integer = 0

@@ -33,7 +33,7 @@ Module Serial
             ' Com 36 carries an error code in dataBuffer(0) and the device address or parameter in
             ' dataBuffer(1). This branch always ends with Exit Sub, so error frames never reach
             ' the Status dispatch.
-            If data.Com = 36 Then
+            If data.Com = Command.COMMAND_MicroRadio_Error Then
                 'I get error message so I stop all operations!
                 MainForm.Cursor = Cursors.Arrow
 
@@ -59,7 +59,7 @@ Module Serial
 
                     ' During the link test, the Link column shows one "?" per missed reply, so the
                     ' table shows progress before the test gives up.
-                    If Status = 28 Then
+                    If Status = SystemStatus.TEST_DEVICE Then
                         i = data.dataBuffer(1)
                         Dim r() As DataRow
                         r = Network_Data.Router.Tables("Device").Select("ADDRESS = '" & i & "'")
@@ -91,7 +91,7 @@ Module Serial
                         End If
 
                         'manage statues of operation for forms
-                        If Status = 9 Then
+                        If Status = SystemStatus.RECUPERO_INFO_DEVICE Then
                             'Read
 
                             Dim r() As DataRow
@@ -103,10 +103,10 @@ Module Serial
 
                             ' Status stays 9 and TimerRead is restarted, so the read loop moves on
                             ' to the next device and leaves this one marked Error.
-                            Status = 9
-                            SecondaryStatus = 0
+                            Status = SystemStatus.RECUPERO_INFO_DEVICE
+                            SecondaryStatus = SystemStatus.IDLE
 
-                        ElseIf Status = 28 Then
+                        ElseIf Status = SystemStatus.TEST_DEVICE Then
                             i = data.Adr
                             ' When Adr is 0, the device address is taken from the error parameter
                             ' in dataBuffer(1).
@@ -121,25 +121,25 @@ Module Serial
                             ' though this device failed.
                             Network_Data.TestTimer.Enabled = True
                             Network_Data.TestTimer.Interval = 100
-                        ElseIf Status = 32 Then
+                        ElseIf Status = SystemStatus.CYC Then
                             i = data.dataBuffer(1)
                             MsgBox("Timeout error from device at address " & i, MsgBoxStyle.Critical, "Timeout Error from network")
 
-                        ElseIf Status = 23 Then
+                        ElseIf Status = SystemStatus.RICHIESTA_DATI_DEVICE Then
                             i = data.Adr
                             MsgBox("Timeout error from device at address " & i, MsgBoxStyle.Critical, "Timeout Error from network")
 
-                        ElseIf Status = 27 Then
+                        ElseIf Status = SystemStatus.RICHIESTA_INFO_ROUTER Then
                             i = data.Adr
                             MsgBox("Timeout error from device at address " & i, MsgBoxStyle.Critical, "Timeout Error from network")
 
-                        ElseIf Status = 18 Then
+                        ElseIf Status = SystemStatus.RICHIESTA_CAMBIO_NETWORK Then
                             'new device
                             i = data.dataBuffer(1)
                             MsgBox("Timeout error from device at address " & i, MsgBoxStyle.Critical, "Timeout Error from network")
                             NewDevice.TimerCheck.Enabled = False
-                            Status = 0
-                            SecondaryStatus = 0
+                            Status = SystemStatus.IDLE
+                            SecondaryStatus = SystemStatus.IDLE
                             Exit Sub
 
                         End If
@@ -156,8 +156,8 @@ Module Serial
                     ProgressForm.Close()
                     ' An unknown error code stops reads, writes and the current operation before
                     ' the code and parameter are shown.
-                    Status = 0
-                    SecondaryStatus = 0
+                    Status = SystemStatus.IDLE
+                    SecondaryStatus = SystemStatus.IDLE
                     Network_Data.TimerRead.Enabled = False
                     Network_Data.TimerWrite.Enabled = False
                     MsgBox("Error: " & vbNewLine & "Error Code = " & data.dataBuffer(0) & vbNewLine & "Parameter = " & data.dataBuffer(1))
@@ -169,8 +169,8 @@ Module Serial
             ' This flag means the sniffer itself did not answer, not a remote device. All
             ' operations are reset and the port is closed.
             If Timeout = True Then
-                Status = 0
-                SecondaryStatus = 0
+                Status = SystemStatus.IDLE
+                SecondaryStatus = SystemStatus.IDLE
                 Connect_Form.Cursor = Cursors.Arrow
                 MsgBox("Sniffer Timeout")
                 SerialManager.StopAndClosePort()
@@ -184,9 +184,9 @@ Module Serial
             MainForm.FlashRXLed()
 
             Select Case Status
-                Case 1 'Connection
+                Case SystemStatus.ATTESA_CONNESSIONE 'Connection
                     'if not reply i exit; wit new step 
-                    If data.Com <> 33 Then Exit Sub
+                    If data.Com <> Command.COMMAND_InfoMicroRadio Then Exit Sub
 
                     'get status from sniffer
                     '**************************
@@ -245,7 +245,7 @@ Module Serial
                     MainForm.info_PanID.Text = a & b
                     SnifferData.panID = i
 
-                    ' These two raw bytes are kept for later checks. Case 3 clears emberStackIsUp
+                    ' These two raw bytes are kept for later checks. DISSOCIAZIONE_IN_CORSO clears emberStackIsUp
                     ' when an autoscan restarts.
                     SnifferData.emberStackIsUp = data.dataBuffer(16)
                     SnifferData.emberNetworkState = data.dataBuffer(17)
@@ -271,33 +271,33 @@ Module Serial
                     End If
 
                     'reset Status
-                    Status = 0
+                    Status = SystemStatus.IDLE
 
-                    If SecondaryStatus = 0 Then
+                    If SecondaryStatus = SystemStatus.IDLE Then
                         'from close network
                         Exit Sub
                     End If
-                Case 3
-                    If data.Com <> 99 Then Exit Sub
+                Case SystemStatus.DISSOCIAZIONE_IN_CORSO
+                    If data.Com <> Command.COMMAND_Dissociate Then Exit Sub
 
-                    ' SecondaryStatus 2 starts a network search. ChannelIndex goes back to 0 so
-                    ' that Case 2 counts channels from the first one again.
-                    If SecondaryStatus = 2 Then
+                    ' SecondaryStatus RICERCA_RETI starts a network search. ChannelIndex goes back to 0
+                    ' so that RICERCA_RETI counts channels from the first one again.
+                    If SecondaryStatus = SystemStatus.RICERCA_RETI Then
                         Network_Finder.Timer1.Interval = 5000
                         Network_Finder.Timer1.Enabled = True
                         Network_Finder.info_message.Text = "Wait, Init Search..."
                         ChannelIndex = 0
-                        SecondaryStatus = 0
+                        SecondaryStatus = SystemStatus.IDLE
                     End If
 
-                    ' SecondaryStatus 30 starts an autoscan, which waits 6 s before the first
+                    ' SecondaryStatus CHANNEL_SCAN_REQUEST starts an autoscan, which waits 6 s before the first
                     ' channel test.
-                    If SecondaryStatus = 30 Then
+                    If SecondaryStatus = SystemStatus.CHANNEL_SCAN_REQUEST Then
                         AutoScan.Timer1.Interval = 6000
                         AutoScan.Timer1.Enabled = True
                         SnifferData.emberStackIsUp = 0
                     End If
-                Case 2
+                Case SystemStatus.RICERCA_RETI
                     'Start Search 
                     '*************
                     Network_Finder.Timer1.Interval = 100
@@ -341,9 +341,9 @@ Module Serial
                         Next
                     End If
 
-                Case 4
+                Case SystemStatus.RICHIESTA_ASSOCIAZIONE
                     Select Case SecondaryStatus
-                        Case 5
+                        Case SystemStatus.AGGIORNA_INFO_SNIFFER
                             'Set Service Network
                             '********************
                             MsgBox("Connection Success!", MsgBoxStyle.Information, "Connection status")
@@ -354,7 +354,7 @@ Module Serial
                                 Network_Finder.Close()
                                 Start_Point.Close()
                                 Network_Data.MdiParent = MainForm
-                                Network_Data.Width = 983
+                                Network_Data.Width = NETWORK_FORM_SIZE
                                 Network_Data.Height = 650
                                 Network_Data.Show()
                             Else
@@ -367,7 +367,7 @@ Module Serial
                                 AutoScan.Close()
                                 Start_Point.Close()
                                 Network_Data.MdiParent = MainForm
-                                Network_Data.Width = 983
+                                Network_Data.Width = NETWORK_FORM_SIZE
                                 Network_Data.Height = 650
                                 Network_Data.Show()
                             Else
@@ -377,19 +377,19 @@ Module Serial
                             'restart sniffer
                             '****************
                             Dim sm As New SerialPortManagerControl.MessageFromPC
-                            ' Com 33 with an empty payload asks the sniffer for its status. Status
-                            ' 1 makes Case 1 handle that reply and refresh the MAC, channel and
-                            ' PanID shown.
+                            ' Com 33 with an empty payload asks the sniffer for its status.
+                            ' ATTESA_CONNESSIONE handles that reply and refreshes the MAC, channel
+                            ' and PanID shown.
                             sm.Adr = 0
-                            sm.Com = 33
+                            sm.Com = Command.COMMAND_InfoMicroRadio
                             sm.Len = 0
                             sm.dataBuffer = Nothing
                             SerialManager.SendSerialMessage(sm, 5000)
 
 
-                            Status = 1
-                            SecondaryStatus = 0
-                        Case 6
+                            Status = SystemStatus.ATTESA_CONNESSIONE
+                            SecondaryStatus = SystemStatus.IDLE
+                        Case SystemStatus.CHANGE_SERVICE_NETWORK
                             'Set Service Network
                             '********************
                             'aggiornats service network
@@ -409,19 +409,19 @@ Module Serial
 
                             'message
                             MsgBox("Service Network is changed!")
-                        Case 16
+                        Case SystemStatus.JUMP_TO_SERVICE_NETWORK
                             CommLog.AddNormalString("<- Service network activated on sniffer", System.Drawing.Color.Green)
-                            Status = 0
-                            SecondaryStatus = 0
+                            Status = SystemStatus.IDLE
+                            SecondaryStatus = SystemStatus.IDLE
 
                             NewDevice.StartSearch()
 
-                        Case 17
+                        Case SystemStatus.JUMP_TO_OLD_NETWORK
 
                                 CommLog.AddNormalString("<-Restore network", System.Drawing.Color.Green)
 
-                                Status = 0
-                                SecondaryStatus = 0
+                                Status = SystemStatus.IDLE
+                                SecondaryStatus = SystemStatus.IDLE
 
                                 ' The search is restarted only if a refresh was pending. The flag
                                 ' is cleared either way.
@@ -431,12 +431,12 @@ Module Serial
                                 End If
                             refreshList = False
                     End Select
-                Case 7
+                Case SystemStatus.RICERCA_ROUTER
                     'new device
                     'Get new router information
                     'From network form
                     Select Case data.Com
-                        Case 51
+                        Case Command.COMMAND_Read_Entry_Information
                             '**********************************************
                             'New Device Found
                             '**************
@@ -470,8 +470,8 @@ Module Serial
                             ' More than one device answering at the same address stops discovery,
                             ' and the row is not added to the table.
                             If data.dataBuffer(15) > 1 Then
-                                Status = 0
-                                SecondaryStatus = 0
+                                Status = SystemStatus.IDLE
+                                SecondaryStatus = SystemStatus.IDLE
 
                                 'stop timer
                                 Network_Data.TimerRead.Enabled = False
@@ -499,7 +499,7 @@ Module Serial
 
 
                             Network_Data.Router.Tables("Device").Rows.Add(nr)
-                        Case 52
+                        Case Command.COMMAND_Indirizzi_Disponibili
                             ' No New Device
                             '**************
 
@@ -509,13 +509,13 @@ Module Serial
                                 r = Network_Data.Router.Tables("Device").Select("ADDRESS = '" & j & "'")
 
                                 ' Only the first unknown address in the list is queried, with one
-                                ' Com 51 request and a 500 ms timeout. Status 7 routes the answer
+                                ' Com 51 request and a 500 ms timeout. RICERCA_ROUTER routes the answer
                                 ' to the Com 51 branch above.
                                 If r.Length = 0 Then
                                     'cerca le informazioni sul singolo router
                                     Dim sm As New SerialPortManagerControl.MessageFromPC
                                     sm.Adr = 0
-                                    sm.Com = 51
+                                    sm.Com = Command.COMMAND_Read_Entry_Information
                                     k = New Byte(0) {}
                                     k(0) = j
                                     sm.Len = 1
@@ -525,8 +525,8 @@ Module Serial
                                     SerialManager.SendSerialMessage(sm, 500)
 
 
-                                    Status = 7
-                                    SecondaryStatus = 0
+                                    Status = SystemStatus.RICERCA_ROUTER
+                                    SecondaryStatus = SystemStatus.IDLE
                                     Exit Sub
                                 End If
                             Next
@@ -540,12 +540,12 @@ Module Serial
                             End If
                     End Select
 
-                Case 8
+                Case SystemStatus.RICERCA_ROUTER_NEW
                     'Get router information
                     'from New Device
                     '**********************
                     Select Case data.Com
-                        Case 51
+                        Case Command.COMMAND_Read_Entry_Information
                             CommLog.AddNormalString("<- Message received for entry " & data.dataBuffer(0), System.Drawing.Color.Green)
                             Dim s As String, b As String
                             s = ""
@@ -561,7 +561,7 @@ Module Serial
                             nr("ADDRESS") = data.dataBuffer(0)
                             nr("MAC") = s
                             NewDevice.NewRouter.Tables("Device").Rows.Add(nr)
-                        Case 52
+                        Case Command.COMMAND_Indirizzi_Disponibili
                             '*****************
                             'no new device
 
@@ -574,7 +574,7 @@ Module Serial
                                     'cerca le informazioni sul singolo router
                                     Dim sm As New SerialPortManagerControl.MessageFromPC
                                     sm.Adr = 0
-                                    sm.Com = 51
+                                    sm.Com = Command.COMMAND_Read_Entry_Information
                                     k = New Byte(0) {}
                                     k(0) = j
                                     sm.Len = 1
@@ -582,8 +582,8 @@ Module Serial
                                     SerialManager.SendSerialMessage(sm, 500)
 
 
-                                    Status = 8
-                                    SecondaryStatus = 0
+                                    Status = SystemStatus.RICERCA_ROUTER_NEW
+                                    SecondaryStatus = SystemStatus.IDLE
                                     Exit Sub
                                 End If
                             Next
@@ -591,11 +591,11 @@ Module Serial
                     End Select
 
 
-                Case 9
+                Case SystemStatus.RECUPERO_INFO_DEVICE
                     'Read  e  wait all reply from device
                     '**********************************
                     Select Case data.Com
-                        Case 78
+                        Case Command.COMMAND_Read_Sequential_BlockData
                             i = data.Adr
                             Dim r() As DataRow
                             r = Network_Data.Router.Tables("Device").Select("ADDRESS = '" & i & "'")
@@ -682,16 +682,16 @@ Module Serial
                             Network_Data.TimerRead.Enabled = True
                     End Select
 
-                Case 32
+                Case SystemStatus.CYC
                     'reset and close connection
-                    Status = 0
-                    SecondaryStatus = 0
+                    Status = SystemStatus.IDLE
+                    SecondaryStatus = SystemStatus.IDLE
 
-                Case 15
+                Case SystemStatus.SCRITTURA_STRINGHE_DEVICE
                     'Set String Device
                     '******************
                     Select Case data.Com
-                        Case 83
+                        Case Command.COMMAND_Write_Sequential_Data
                             ''non ricevo tototal state
 
                             'aggiornamento actual
@@ -736,11 +736,11 @@ Module Serial
                             End If
                     End Select
 
-                Case 14
+                Case SystemStatus.SCRITTURA_CONFIG_DEVICE
                     'Set Device Configuartion
                     '*************************
                     Select Case data.Com
-                        Case 83
+                        Case Command.COMMAND_Write_Sequential_Data
                             'set ack
                             i = data.Adr
                             Dim r() As DataRow
@@ -795,12 +795,12 @@ Module Serial
                             End If
                     End Select
 
-                Case 18
+                Case SystemStatus.RICHIESTA_CAMBIO_NETWORK
                     'Init device information
                     '************************
                     Dim sm As New SerialPortManagerControl.MessageFromPC
                     Select Case data.Com
-                        Case 111
+                        Case Command.COMMAND_Change_Network
                             Dim scopro As Integer
                             scopro = data.Adr
                             sm.Adr = scopro
@@ -814,12 +814,12 @@ Module Serial
                                 r(0)("RequestStatus") = "selection_received"
                                 r(0)("Info") = "success!"
                             End If
-                            Status = 0
-                            SecondaryStatus = 0
+                            Status = SystemStatus.IDLE
+                            SecondaryStatus = SystemStatus.IDLE
                             'can restart
                             NewDevice.TimerCheck.Enabled = True
 
-                        Case 83
+                        Case Command.COMMAND_Write_Sequential_Data
                             'set ack - assegnamento router information
                             sm.Adr = data.Adr
                             Dim r() As DataRow
@@ -828,12 +828,12 @@ Module Serial
                                 r(0)("RequestStatus") = "router_initialize_sent"
                             End If
 
-                        Case 99
+                        Case Command.COMMAND_Trig_Command
                             'device initialized!
                             ProgressForm.Label1.Text = "Ready"
                             ProgressForm.Close()
-                            Status = 0
-                            SecondaryStatus = 0
+                            Status = SystemStatus.IDLE
+                            SecondaryStatus = SystemStatus.IDLE
 
                             Dim r() As DataRow
                             r = NewDevice.NewRouter.Tables("Device").Select("RequestStatus='router_initialize_sent' AND Enabled=true AND address='" & data.Adr & "'")
@@ -841,28 +841,29 @@ Module Serial
                                 r(0)("RequestStatus") = "router_change_network_success!"
                             End If
 
-                            Status = 0
-                            SecondaryStatus = 0
+                            Status = SystemStatus.IDLE
+                            SecondaryStatus = SystemStatus.IDLE
 
                     End Select
-                Case 19
+                Case SystemStatus.RICHIESTA_INIZIALIZZAZIONE_DEVICE
                     'router initialize
                     '******************
                     Dim sm As New SerialPortManagerControl.MessageFromPC
                     Select Case data.Com
-                        Case 83
-                            ' Only SecondaryStatus 20 sends the 38-byte Com 83 frame and keeps
-                            ' Status 19. Any other value moves on to Com 111 and Status 18.
-                            If SecondaryStatus <> 20 Then
+                        Case Command.COMMAND_Write_Sequential_Data
+                            ' Only RICHIESTA_INIZIALIZZAZIONE_CONFIG sends the 38-byte Com 83 frame and
+                            ' keeps RICHIESTA_INIZIALIZZAZIONE_DEVICE. Any other value moves on to
+                            ' Com 111 and RICHIESTA_CAMBIO_NETWORK.
+                            If SecondaryStatus <> SystemStatus.RICHIESTA_INIZIALIZZAZIONE_CONFIG Then
                                 'no device initialize
-                                Status = 18
-                                SecondaryStatus = 0
+                                Status = SystemStatus.RICHIESTA_CAMBIO_NETWORK
+                                SecondaryStatus = SystemStatus.IDLE
                                 'set station
                                 i = NewDevice.DataGridView1.CurrentRow.Index
 
                                 i = NewDevice.NewRouter.Tables("Device").Rows(i)("Address")
                                 sm.Adr = i
-                                sm.Com = 111
+                                sm.Com = Command.COMMAND_Change_Network
                                 sm.Len = 4
                                 k = New Byte(3) {}
                                 k(0) = SnifferData.Channel
@@ -877,8 +878,8 @@ Module Serial
                                 ProgressForm.Label1.Text = "Init device information... please wait"
                             Else
                                 'set station
-                                Status = 19
-                                SecondaryStatus = 0
+                                Status = SystemStatus.RICHIESTA_INIZIALIZZAZIONE_DEVICE
+                                SecondaryStatus = SystemStatus.IDLE
                                 i = NewDevice.DataGridView1.CurrentRow.Index
 
                                 i = NewDevice.NewRouter.Tables("Device").Rows(i)("Address")
@@ -892,7 +893,7 @@ Module Serial
                                 k(2) = 128
 
                                 sm.Adr = i
-                                sm.Com = 83
+                                sm.Com = Command.COMMAND_Write_Sequential_Data
                                 For j = 3 To 37
                                     k(j) = 0
                                 Next
@@ -902,14 +903,14 @@ Module Serial
                                 ProgressForm.Label1.Text = "Init device information... please wait"
                             End If
                     End Select
-                Case 21
+                Case SystemStatus.RICHIESTA_BOOT_NORMAL
                     'in normal mode
                     '***************
                     CommLog.AddNormalString("<- Device " & data.Adr & "in Normal Boot", Color.Green)
 
 
                     FirmwareUpgrade.Timer1.Enabled = True
-                Case 22
+                Case SystemStatus.RICHIESTA_BOOT_CLONE
                     'in clone mode
                     '**************
                     CommLog.AddNormalString("<- Device " & data.Adr & "in Clone Boot", Color.Green)
@@ -917,26 +918,26 @@ Module Serial
 
                     '*********************
 
-                Case 23
+                Case SystemStatus.RICHIESTA_DATI_DEVICE
                     'dati da fareviusualizzare
                     SourceDataForm.DataInterpreter(data.dataBuffer)
 
-                Case 24
+                Case SystemStatus.SCRITTURA_DATI_DEVICE
                     'write request
                     '*************
                     SourceDataForm.TimerWrite.Enabled = True
-                Case 26
+                Case SystemStatus.SCRITTURA_DATI_TERMINALE
                     'write request
                     '*************
                     SourceTerminalForm.TimerWrite.Enabled = True
-                Case 25
+                Case SystemStatus.RICHIESTA_DATI_TERMINALE
                     'dati da fareviusualizzare
                     SourceTerminalDataForm.DataInterpreter(data.dataBuffer)
 
-                Case 27
+                Case SystemStatus.RICHIESTA_INFO_ROUTER
                     'info
                     InfoRouterForm.DataInterpreter(data.dataBuffer)
-                Case 28
+                Case SystemStatus.TEST_DEVICE
                     i = data.Adr
                     Dim r() As DataRow
                     r = Network_Data.Router.Tables("Device").Select("ADDRESS = '" & i & "'")
@@ -946,12 +947,12 @@ Module Serial
                     End If
                     Network_Data.TestTimer.Enabled = True
                     Network_Data.TestTimer.Interval = 100
-                Case 29
+                Case SystemStatus.RESET_REQUEST
                     'reset
                     '******
                     MsgBox("Router Reset ok!", MsgBoxStyle.Information)
-                    Status = 0
-                Case 30
+                    Status = SystemStatus.IDLE
+                Case SystemStatus.CHANNEL_SCAN_REQUEST
 
                     'function test - history 
                     i = data.dataBuffer(3)

@@ -306,7 +306,7 @@ Public Class SerialPortManagerControl
 
                     ' Command 36 replies are passed on whatever was last sent. All others must
                     ' match both address and command.
-                    If MessageRx.Com <> 36 Then
+                    If MessageRx.Com <> Command.COMMAND_MicroRadio_Error Then
                         If Not (MessageRx.Com = m_CommandSent) Or Not (MessageRx.Adr = m_AddressSent) Then
                             MessageStarted = False
                             UseCesIndex = 0

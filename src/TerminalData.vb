@@ -33,7 +33,7 @@ Public Class TerminalData
         Dim RequestMsg As SerialPortManagerControl.MessageFromPC
 
         RequestMsg.Adr = DeviceAddress 'PannelAddress
-        RequestMsg.Com = 76 '"L"c
+        RequestMsg.Com = Command.COMMAND_Read_Sequential_Data '"L"c
         ReDim data(2)
         RequestMsg.Len = 3
         ' Read request data is [byte count, address high, address low]. For 800 (&H0320) this is
@@ -43,8 +43,8 @@ Public Class TerminalData
         data(2) = CInt(StartBlockAddress And &HFF&)
         RequestMsg.dataBuffer = data
         Serial.SerialManager.SendSerialMessage(RequestMsg, 5000)
-        Status = 25
-        SecondaryStatus = 0
+        Status = SystemStatus.RICHIESTA_DATI_TERMINALE
+        SecondaryStatus = SystemStatus.IDLE
     End Sub
 
     ''' <summary>
@@ -341,7 +341,7 @@ Public Class TerminalData
                 ListAnalog(loop1).Item("write") = "*"
                 index += 2
             Next
-            Msg.Com = 83 '"S"c
+            Msg.Com = Command.COMMAND_Write_Sequential_Data '"S"c
             Msg.Adr = DeviceAddress
             Msg.dataBuffer = Value
             Msg.Len = 3 + Bytetowrite
@@ -349,8 +349,8 @@ Public Class TerminalData
             ' block goes out only after something else re-enables TimerWrite.
             Me.TimerWrite.Enabled = False
             Serial.SerialManager.SendSerialMessage(Msg, 5000)
-            Status = 26
-            SecondaryStatus = 0
+            Status = SystemStatus.SCRITTURA_DATI_TERMINALE
+            SecondaryStatus = SystemStatus.IDLE
             Exit Sub
         End If
 
@@ -374,14 +374,14 @@ Public Class TerminalData
                 ListAnalog(loop1).Item("write") = "*"
                 index += 2
             Next
-            Msg.Com = 83 '"S"c
+            Msg.Com = Command.COMMAND_Write_Sequential_Data '"S"c
             Msg.Adr = DeviceAddress
             Msg.dataBuffer = Value
             Msg.Len = 3 + Bytetowrite
             Me.TimerWrite.Enabled = False
             Serial.SerialManager.SendSerialMessage(Msg, 5000)
-            Status = 26
-            SecondaryStatus = 0
+            Status = SystemStatus.SCRITTURA_DATI_TERMINALE
+            SecondaryStatus = SystemStatus.IDLE
             Exit Sub
         End If
 
@@ -404,20 +404,20 @@ Public Class TerminalData
                 ListAnalog(loop1).Item("write") = "*"
                 index += 1
             Next
-            Msg.Com = 83 '"S"c
+            Msg.Com = Command.COMMAND_Write_Sequential_Data '"S"c
             Msg.Adr = DeviceAddress
             Msg.dataBuffer = Value
             Msg.Len = 3 + Bytetowrite
             Me.TimerWrite.Enabled = False
             Serial.SerialManager.SendSerialMessage(Msg, 5000)
-            Status = 26
-            SecondaryStatus = 0
+            Status = SystemStatus.SCRITTURA_DATI_TERMINALE
+            SecondaryStatus = SystemStatus.IDLE
             Exit Sub
         End If
 
         ' Reached only when no pending rows remain; ends the write.
-        Status = 0
-        SecondaryStatus = 0
+        Status = SystemStatus.IDLE
+        SecondaryStatus = SystemStatus.IDLE
         TimerWrite.Enabled = False
         Progress.Value = 0
     End Sub

@@ -69,7 +69,7 @@ Public Class ConnectTests
             Assert.True(f.WaitFor(Function() App.Connect_Form.btn_Connect.Enabled, 3000))
             f.Ui(Sub()
                      Assert.False(RaldeRix.Serial.SerialManager.SerialPortIsOpen)
-                     Assert.Equal(0, RaldeRix.Public_Data.Status)
+                     Assert.Equal(CInt(RaldeRix.SystemStatus.IDLE), RaldeRix.Public_Data.Status)
                      AssertReset()
                  End Sub)
         Finally
@@ -101,7 +101,7 @@ Public Class ConnectTests
         f.AnswerMsgBox("cannot be opened")
         f.Ui(Sub()
                  Assert.False(RaldeRix.Serial.SerialManager.SerialPortIsOpen)
-                 Assert.Equal(0, RaldeRix.Public_Data.Status)
+                 Assert.Equal(CInt(RaldeRix.SystemStatus.IDLE), RaldeRix.Public_Data.Status)
                  App.Connect_Form.ListBox1.Items.Remove("/dev/ttyS-none")
              End Sub)
     End Sub

@@ -123,7 +123,7 @@ Public Class DeviceDataTests
                   t.Select("Type = 'Dig' AND Index = '1'")(0)("Value") = "0"
               End Sub)
         ClickConfirmed(Function() App.TerminalData.Button3)
-        Assert.True(fx.WaitFor(Function() RaldeRix.Status = 0 AndAlso Not App.TerminalData.TimerWrite.Enabled AndAlso
+        Assert.True(fx.WaitFor(Function() RaldeRix.Status = RaldeRix.SystemStatus.IDLE AndAlso Not App.TerminalData.TimerWrite.Enabled AndAlso
                                           t.Select("write = ''").Length = 0, 20000))
         ' the device now holds the values; the "Ad=" rows went out as they were read
         Assert.Equal(-2, d.GetAnalog(2))
@@ -167,7 +167,7 @@ Public Class DeviceDataTests
         Dim topology As Byte = d.Memory(&H80)
         Dim before As Integer = fx.Link.Received.Count
         ClickConfirmed(Function() App.DataForm.Button3)
-        Assert.True(fx.WaitFor(Function() RaldeRix.Status = 0 AndAlso t.Select("write = ''").Length = 0 AndAlso
+        Assert.True(fx.WaitFor(Function() RaldeRix.Status = RaldeRix.SystemStatus.IDLE AndAlso t.Select("write = ''").Length = 0 AndAlso
                                           Not App.DataForm.TimerWrite.Enabled, 20000))
         Dim writes As Integer = 0
         SyncLock fx.Link.Received

@@ -20,7 +20,7 @@ Public Class NetworkDataTests
         fx.AssertNothingLeft()
     End Sub
 
-    ' Opens the window as Serial Case 4/5 does and runs Start Search to its end.
+    ' Opens the window as Serial.vb's AGGIORNA_INFO_SNIFFER does and runs Start Search to its end.
     Private Sub OpenAndSearch(Optional prepare As Action(Of Sniffer.SnifferModel) = Nothing)
         fx.ResetProgram()
         fx.ResetModel()

@@ -57,7 +57,7 @@ Public Class NetworkFinderTests
                  Assert.Equal("Network Found = " & expected.Count, App.Network_Finder.Label3.Text)
                  Assert.Equal(3, App.Network_Finder.progress.Value)
                  Assert.Equal(3, App.Network_Finder.progress.Maximum)
-                 Assert.Equal(0, RaldeRix.Public_Data.Status)
+                 Assert.Equal(CInt(RaldeRix.SystemStatus.IDLE), RaldeRix.Public_Data.Status)
              End Sub)
         ' 99 first, then one 48 per channel with the scan time of the first duration (8)
         Dim sent As List(Of Byte())
@@ -90,7 +90,7 @@ Public Class NetworkFinderTests
              End Sub)
         Later(Sub() App.Network_Finder.Button2.PerformClick())
         f.AnswerMsgBox("Select a network")
-        Assert.Equal(0, f.Ui(Function() RaldeRix.Public_Data.Status))
+        Assert.Equal(CInt(RaldeRix.SystemStatus.IDLE), f.Ui(Function() RaldeRix.Public_Data.Status))
     End Sub
 
     <Fact>
@@ -117,7 +117,7 @@ Public Class NetworkFinderTests
                  App.Start_Point.Button3.PerformClick()
                  App.AutoScan.Button1.PerformClick()
              End Sub)
-        Assert.True(f.WaitFor(Function() RaldeRix.Public_Data.Status = 4, 30000))
+        Assert.True(f.WaitFor(Function() RaldeRix.Public_Data.Status = RaldeRix.SystemStatus.RICHIESTA_ASSOCIAZIONE, 30000))
         f.Ui(Sub()
                  Assert.Equal(15, App.AutoScan.ListBox1.Items.Count)
                  For ch As Integer = 12 To 26
@@ -125,14 +125,14 @@ Public Class NetworkFinderTests
                  Next
              End Sub)
         f.AnswerMsgBox("Connection Success!")
-        Assert.True(f.WaitFor(Function() RaldeRix.Public_Data.Status = 0 And App.Network_Data.Visible))
+        Assert.True(f.WaitFor(Function() RaldeRix.Public_Data.Status = RaldeRix.SystemStatus.IDLE And App.Network_Data.Visible))
         Assert.Equal(quiet, f.Model.Channel)
         Assert.Equal("Channel: " & quiet, f.Ui(Function() App.MainForm.Info_Channel.Text))
         Assert.False(f.Ui(Function() App.AutoScan.Visible))
     End Sub
 
     Private Sub AssertJoined(ByVal channel As Integer, ByVal pan As String)
-        Assert.True(f.WaitFor(Function() RaldeRix.Public_Data.Status = 0 And App.MainForm.Info_Channel.Text = "Channel: " & channel))
+        Assert.True(f.WaitFor(Function() RaldeRix.Public_Data.Status = RaldeRix.SystemStatus.IDLE And App.MainForm.Info_Channel.Text = "Channel: " & channel))
         Assert.Equal(channel, f.Model.Channel)
         f.Ui(Sub()
                  Assert.Equal("PanID: 0x" & pan, App.MainForm.info_PanID.Text)

@@ -1,5 +1,7 @@
 ''' <summary>New devices: service network, search, initialisation and return (NewDevice, Serial.vb
-''' Cases 4/6, 4/16, 4/17, 8, 18, 19) against the stand-in's service network on channel 11.</summary>
+''' CHANGE_SERVICE_NETWORK, JUMP_TO_SERVICE_NETWORK, JUMP_TO_OLD_NETWORK, RICERCA_ROUTER_NEW,
+''' RICHIESTA_CAMBIO_NETWORK, RICHIESTA_INIZIALIZZAZIONE_DEVICE) against the stand-in's service
+''' network on channel 11.</summary>
 <Collection("Program")>
 Public Class NewDeviceTests
     Implements IDisposable
@@ -55,18 +57,18 @@ Public Class NewDeviceTests
         Return s
     End Function
 
-    ' A 111 reply handled with Status 18, as a repeated or late reply would be.
+    ' A 111 reply handled with RICHIESTA_CAMBIO_NETWORK, as a repeated or late reply would be.
     Private Sub Reply111(address As Integer)
         fx.Ui(Sub()
                  Dim sm As New RaldeRix.SerialPortManagerControl.MessageFromPC
-                 sm.Adr = address : sm.Com = 111 : sm.Len = 4
+                 sm.Adr = address : sm.Com = RaldeRix.Command.COMMAND_Change_Network : sm.Len = 4
                  sm.dataBuffer = New Byte() {15, 60, &H34, 255}
                  RaldeRix.SerialManager.SendSerialMessage(sm, 5000)
-                 RaldeRix.Public_Data.Status = 18
+                 RaldeRix.Public_Data.Status = RaldeRix.SystemStatus.RICHIESTA_CAMBIO_NETWORK
              End Sub)
-        ' Case 18/111 sets Status 0 and restarts TimerCheck: stop it before it ticks.
+        ' That reply sets IDLE and restarts TimerCheck: stop it before it ticks.
         Assert.True(fx.WaitFor(Function()
-                                  If RaldeRix.Public_Data.Status <> 0 Then Return False
+                                  If RaldeRix.Public_Data.Status <> RaldeRix.SystemStatus.IDLE Then Return False
                                   App.NewDevice.TimerCheck.Enabled = False
                                   Return True
                               End Function))
@@ -75,14 +77,14 @@ Public Class NewDeviceTests
     <Fact>
     Public Sub ServiceNetworkIsStoredFromTheAssociateReply()
         OpenNewDevice()
-        ' What the finder's service mode sends for the chosen network (Case 4/6).
+        ' What the finder's service mode sends for the chosen network (CHANGE_SERVICE_NETWORK).
         fx.Ui(Sub()
                  Dim sm As New RaldeRix.SerialPortManagerControl.MessageFromPC
-                 sm.Adr = 0 : sm.Com = 110 : sm.Len = 3
+                 sm.Adr = 0 : sm.Com = RaldeRix.Command.COMMAND_Associate : sm.Len = 3
                  sm.dataBuffer = New Byte() {20, &H22, &H22}
                  RaldeRix.SerialManager.SendSerialMessage(sm, 5000)
-                 RaldeRix.Public_Data.Status = 4
-                 RaldeRix.Public_Data.SecondaryStatus = 6
+                 RaldeRix.Public_Data.Status = RaldeRix.SystemStatus.RICHIESTA_ASSOCIAZIONE
+                 RaldeRix.Public_Data.SecondaryStatus = RaldeRix.SystemStatus.CHANGE_SERVICE_NETWORK
              End Sub)
         fx.AnswerMsgBox("Service Network is changed")
         Assert.Equal(20, fx.Ui(Function() App.NewDevice.serviceChannel))

@@ -161,7 +161,7 @@ Public Class ProgramFixture
                App.Connect_Form.ListBox1.SelectedItem = PortName
                App.Connect_Form.btn_Connect.PerformClick()
            End Sub)
-        Assert.True(WaitFor(Function() App.MainForm.status_Stato.Text.StartsWith("Connected") And RaldeRix.Public_Data.Status = 0), "not connected")
+        Assert.True(WaitFor(Function() App.MainForm.status_Stato.Text.StartsWith("Connected") And RaldeRix.Public_Data.Status = RaldeRix.SystemStatus.IDLE), "not connected")
     End Sub
 
     Public Sub Disconnect()
@@ -175,8 +175,8 @@ Public Class ProgramFixture
                For Each child As Form In App.MainForm.MdiChildren
                    If Not child Is App.Connect_Form And Not child Is App.CommLog Then child.Close()
                Next
-               RaldeRix.Public_Data.Status = 0
-               RaldeRix.Public_Data.SecondaryStatus = 0
+               RaldeRix.Public_Data.Status = RaldeRix.SystemStatus.IDLE
+               RaldeRix.Public_Data.SecondaryStatus = RaldeRix.SystemStatus.IDLE
            End Sub)
     End Sub
 

@@ -30,7 +30,7 @@ Public Class StartTests
         f.Ui(Sub()
                  AddHandler RaldeRix.Serial.SerialManager.ReceivedPacked, handler
                  Dim sm As New RaldeRix.SerialPortManagerControl.MessageFromPC
-                 sm.Adr = 0 : sm.Com = 33 : sm.Len = 0
+                 sm.Adr = 0 : sm.Com = RaldeRix.Command.COMMAND_InfoMicroRadio : sm.Len = 0
                  RaldeRix.Serial.SerialManager.SendSerialMessage(sm, 5000)
              End Sub)
         Assert.True(done.WaitOne(6000))
