@@ -5,7 +5,7 @@ Public Class FirmwareUpgrade
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim Ricevuto() As Byte = New Byte(0) {}
+        Dim messaggio() As Byte = New Byte(0) {}
         Dim NewMex As SerialPortManagerControl.MessageFromPC
 
         NewMex.Adr = destination.Text
@@ -13,13 +13,13 @@ Public Class FirmwareUpgrade
 
         ' The payload is four bytes and Len must match. Only the first byte differs from the
         ' message Timer1_Tick sends.
-        ReDim Ricevuto(3)
-        Ricevuto(0) = &HBB
-        Ricevuto(1) = &H50
-        Ricevuto(2) = &H52
-        Ricevuto(3) = &H43
+        ReDim messaggio(3)
+        messaggio(0) = &HBB
+        messaggio(1) = &H50
+        messaggio(2) = &H52
+        messaggio(3) = &H43
         NewMex.Len = 4
-        NewMex.dataBuffer = Ricevuto
+        NewMex.dataBuffer = messaggio
         Serial.SerialManager.SendSerialMessage(NewMex, 5000)
 
         ' Timer1_Tick sets RICHIESTA_BOOT_CLONE after its own send.
@@ -28,7 +28,7 @@ Public Class FirmwareUpgrade
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        Dim Ricevuto() As Byte = New Byte(0) {}
+        Dim messaggio() As Byte = New Byte(0) {}
         Dim NewMex As SerialPortManagerControl.MessageFromPC
 
         ' Disabled first so that each time it is enabled, the source address gets the message only
@@ -38,13 +38,13 @@ Public Class FirmwareUpgrade
         NewMex.Adr = source.Text
         NewMex.Com = Command.COMMAND_Trig_Command
 
-        ReDim Ricevuto(3)
-        Ricevuto(0) = &HBA
-        Ricevuto(1) = &H50
-        Ricevuto(2) = &H52
-        Ricevuto(3) = &H43
+        ReDim messaggio(3)
+        messaggio(0) = &HBA
+        messaggio(1) = &H50
+        messaggio(2) = &H52
+        messaggio(3) = &H43
         NewMex.Len = 4
-        NewMex.dataBuffer = Ricevuto
+        NewMex.dataBuffer = messaggio
         Serial.SerialManager.SendSerialMessage(NewMex, 5000)
 
         Status = SystemStatus.RICHIESTA_BOOT_CLONE

@@ -9,8 +9,8 @@ Public Class InfoRouterForm
     Private bytetoread As Integer = &H3C
     Private CurrentType As Char 'T=T01/T02 , E=Easy
     Private StartBlockAddress As Integer ' Address to read the block of data
-    Private k As Integer
-    Private w As Integer
+    Private ScrollRow As Integer
+    Private SelectedRow As Integer
 
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -18,10 +18,10 @@ Public Class InfoRouterForm
         Dim messaggio(0) As Byte
         Dim Inviomessaggio As SerialPortManagerControl.MessageFromPC
         ' memorizza la colonna di scroll del datagrid
-        k = DataGridView1.FirstDisplayedScrollingRowIndex
+        ScrollRow = DataGridView1.FirstDisplayedScrollingRowIndex
         ' se c'è una riga selezionata memorizzane la posizione
         If DataGridView1.SelectedRows.Count > 0 Then
-            w = DataGridView1.SelectedRows(0).Index
+            SelectedRow = DataGridView1.SelectedRows(0).Index
         End If
 
         Dati.Tables("Device").Clear()
@@ -110,22 +110,19 @@ Public Class InfoRouterForm
 
         ' Four bytes, high byte first, are summed as Double, so values above the Integer range (up
         ' to 4294967295) still fit. Example: 0, 1, 0, 0 gives 65536.
-        Dim long1 As Double = buffer(19) * 16777216.0 + buffer(20) * 65536.0 + buffer(21) * 256.0 + buffer(22)
+        Dim secondsFromReset As Double = buffer(19) * 16777216.0 + buffer(20) * 65536.0 + buffer(21) * 256.0 + buffer(22)
         riga = Dati.Tables("Device").NewRow
         riga("Index") = 16
         riga("Description") = "Second from reset"
-        riga("Value") = long1
+        riga("Value") = secondsFromReset
         Dati.Tables("Device").Rows.Add(riga)
 
         ' ShortID and PanID are shown as four hex digits with the first byte leading: 0x12, 0x0A
         ' gives "120A".
-        Dim str1 As String = StrHex(buffer(23))
-        Dim str2 As String = StrHex(buffer(24))
-        Dim str As String = str1 & str2
         riga = Dati.Tables("Device").NewRow
         riga("Index") = 20
         riga("Description") = "Router ShortID"
-        riga("Value") = str
+        riga("Value") = StrHex(buffer(23)) & StrHex(buffer(24))
         Dati.Tables("Device").Rows.Add(riga)
 
         riga = Dati.Tables("Device").NewRow
@@ -140,13 +137,10 @@ Public Class InfoRouterForm
         riga("Value") = buffer(27)
         Dati.Tables("Device").Rows.Add(riga)
 
-        str1 = StrHex(buffer(28))
-        str2 = StrHex(buffer(29))
-        str = str1 & str2
         riga = Dati.Tables("Device").NewRow
         riga("Index") = 25
         riga("Description") = "Network PanID"
-        riga("Value") = str
+        riga("Value") = StrHex(buffer(28)) & StrHex(buffer(29))
         Dati.Tables("Device").Rows.Add(riga)
 
         riga = Dati.Tables("Device").NewRow
@@ -265,11 +259,11 @@ Public Class InfoRouterForm
         riga("Value") = buffer(53)
         Dati.Tables("Device").Rows.Add(riga)
 
-        ' k is -1 when no row was displayed before the read, for example on the first read, so the
-        ' saved scroll and selection are restored only after a previous table was shown.
-        If k >= 0 Then
-            DataGridView1.FirstDisplayedScrollingRowIndex = k
-            DataGridView1.Rows(w).Selected = True
+        ' ScrollRow is -1 when no row was displayed before the read, for example on the first read, so
+        ' the saved scroll and selection are restored only after a previous table was shown.
+        If ScrollRow >= 0 Then
+            DataGridView1.FirstDisplayedScrollingRowIndex = ScrollRow
+            DataGridView1.Rows(SelectedRow).Selected = True
         End If
 
     End Sub
@@ -326,29 +320,10 @@ Public Class InfoRouterForm
         ''- Graphics è una libreria un po complessa ma che facilita il disegno - 
         Dim g As Graphics = e.Graphics
         Dim row As Integer
-        Dim f, f1, f2 As Font
-        Dim b1, b2, b3, b4 As Brush
-        Dim colwidht As Integer
-        f = New Font("Arial", 12, FontStyle.Bold)
+        Dim f1, f2 As Font
         f1 = New Font("Arial", 10, FontStyle.Bold)
         f2 = New Font("Courier New", 8, FontStyle.Regular)
         Dim f3 As Font = New Font("Courier New", 8, FontStyle.Bold)
-        Dim f5 As Font = New Font("Arial", 6, FontStyle.Regular)
-        b2 = Brushes.Blue
-        b1 = Brushes.Black
-        b3 = Brushes.Red
-        b4 = Brushes.Gray
-
-        '' Set up pens for drawing 
-        Dim redPen As Pen = New Pen(Color.Red, 1)
-        Dim greenPen As Pen = New Pen(Color.Green, 1)
-        Dim greenPen2 As Pen = New Pen(Color.Green, 3)
-        Dim bluePen As Pen = New Pen(Color.Blue, 1)
-        Dim blackPen As Pen = New Pen(Color.Black, 1)
-        Dim graybrush As Pen = New Pen(Color.Gray, 9)
-        Dim blackPen2 As Pen = New Pen(Color.Black, 2)
-        Dim beigePen As Pen = New Pen(Color.Beige, 1)
-        Dim silverPen As Pen = New Pen(Color.Silver, 1)
 
         Dim sx As Short = 40
         Dim sy As Short = 70
@@ -365,14 +340,14 @@ Public Class InfoRouterForm
 
         sx = 40
         sy = 150
-        ' Rows start at y = 150 and sy advances 15 per row: 150, 165, 180. colwidht stays 0, so
-        ' its terms add nothing. Each separator line is 15 below its text and ends at x = 540.
+        ' Rows start at y = 150 and sy advances 15 per row: 150, 165, 180. Each separator line is
+        ' 15 below its text and ends at x = 540.
         ' HasMorePages is never set, so everything is drawn on one page.
         For row = 0 To Dati.Tables("Device").Rows.Count - 1
-            g.DrawLine(Pens.LightGray, sx, sy + 15 * colwidht + 15, 540, sy + 15 * colwidht + 15)
-            g.DrawString(CStr(Dati.Tables("Device").Rows(row)("Index")), f2, Brushes.Black, sx, sy + 15 * colwidht)
-            g.DrawString(CStr(Dati.Tables("Device").Rows(row)("Description")), f2, Brushes.Black, sx + 70, sy + 15 * colwidht)
-            g.DrawString(CStr(Dati.Tables("Device").Rows(row)("Value")), f2, Brushes.Black, sx + 380, sy + 15 * colwidht)
+            g.DrawLine(Pens.LightGray, sx, sy + 15, 540, sy + 15)
+            g.DrawString(CStr(Dati.Tables("Device").Rows(row)("Index")), f2, Brushes.Black, sx, sy)
+            g.DrawString(CStr(Dati.Tables("Device").Rows(row)("Description")), f2, Brushes.Black, sx + 70, sy)
+            g.DrawString(CStr(Dati.Tables("Device").Rows(row)("Value")), f2, Brushes.Black, sx + 380, sy)
             sy = sy + 15
         Next
 

@@ -12,7 +12,6 @@ Partial Public Class Network_Data
     Private Function AddNode(ByVal address As String, ByVal Shortaddress As String, ByVal DeviceName As String, ByVal ZoneName As String, ByVal OffLinestatus As Boolean, Optional ByVal HasTerminal As Boolean = False) As TreeNode
         'Verifica se nella selezione corrente è presente una Master
         Dim addItem As Integer
-        Dim ReturnNode As TreeNode
 
         Dim NodeDataSlave As New NodeInfo
         Dim NodeDataTerminal As New NodeInfo
@@ -63,8 +62,7 @@ Partial Public Class Network_Data
             selNode.Nodes.Add(newNode)
 
             selNode.Expand()
-            ReturnNode = newNode
-            Return ReturnNode
+            Return newNode
         Else
             'Aggiunge una nuova Zona Idronica
             selNode = New TreeNode
@@ -135,13 +133,12 @@ Partial Public Class Network_Data
             selNode.Expand()
 
             'Ritorna il nodo master come nodo di ritorno
-            ReturnNode = newNode
-            Return ReturnNode
+            Return newNode
 
         End If
     End Function
 
-    Private Sub DataGridView1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Data1.MouseUp
+    Private Sub Data1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Data1.MouseUp
         ' Empty means no press is pending, so mouse moves no longer start a drag.
         dragBoxFromMouseDown = Rectangle.Empty
     End Sub
@@ -163,11 +160,10 @@ Partial Public Class Network_Data
         ' A node dragged from the tree carries only its address and is not added again.
         If UBound(addressParts) < 4 Then Exit Sub
 
-        Dim nuovoNodo As TreeNode
-        ' The payload is built in DataGridView1_MouseMove as
+        ' The payload is built in Data1_MouseMove as
         ' MAC,ADDRESS,ZonaIdronica,NomeEsteso,SHORT, so index 1 is the address, 4 the short
         ' address, 3 the name and 2 the zone. A comma inside any field shifts these indexes.
-        nuovoNodo = AddNode(addressParts(1), addressParts(4), addressParts(3), addressParts(2), False, False)
+        AddNode(addressParts(1), addressParts(4), addressParts(3), addressParts(2), False, False)
 
         Me.Data1.Rows.Item(trascinato).Selected = False
         'Azzera le coordinate del mouse
@@ -178,7 +174,7 @@ Partial Public Class Network_Data
     ''' This runs on the grid while its drag is in progress, so the tree selection follows the
     ''' cursor and AddNode reads it at the drop.
     ''' </summary>
-    Private Sub DataGridView1_QueryContinueDrag(ByVal sender As Object, ByVal e As System.Windows.Forms.QueryContinueDragEventArgs) Handles Data1.QueryContinueDrag
+    Private Sub Data1_QueryContinueDrag(ByVal sender As Object, ByVal e As System.Windows.Forms.QueryContinueDragEventArgs) Handles Data1.QueryContinueDrag
         Dim tPoint As Point
         Dim hit As TreeViewHitTestInfo
 
@@ -194,7 +190,7 @@ Partial Public Class Network_Data
 
     End Sub
 
-    Private Sub DataGridView1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Data1.MouseMove
+    Private Sub Data1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Data1.MouseMove
         If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
 
             If Data1.RowCount = 0 Then Exit Sub
@@ -202,7 +198,7 @@ Partial Public Class Network_Data
             Dim intIdx As Integer
             ' The grid row index is used directly on the Device table, so grid rows must stay in
             ' the same order as the table rows.
-            intIdx = DirectCast(Data1.CurrentRow.Index, Integer)
+            intIdx = Data1.CurrentRow.Index
             ' Kept so Tree_DragDrop can deselect this row after the drop.
             trascinato = intIdx
             ' A device already in the tree has a node named after its address, and such a device
@@ -268,7 +264,7 @@ Partial Public Class Network_Data
                 selNode = Me.TreeView1.SelectedNode
                 nodeData = CType(selNode.Tag, NodeInfo)
                 Dim strValori As String
-                ' The payload is only the address. DataGridView1_DragDrop finds the row and the
+                ' The payload is only the address. Data1_DragDrop finds the row and the
                 ' node from it.
                 strValori = nodeData.Address
                 Me.TreeView1.DoDragDrop(strValori, DragDropEffects.Copy Or DragDropEffects.Move)
@@ -279,7 +275,7 @@ Partial Public Class Network_Data
         End If
     End Sub
 
-    Private Sub DataGridView1_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Data1.DragEnter
+    Private Sub Data1_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Data1.DragEnter
         'Stabilisce sono per il tree visualizza qualcosa
         If e.Data.GetDataPresent(System.Windows.Forms.DataFormats.Text) Then
             e.Effect = Windows.Forms.DragDropEffects.Move
@@ -288,7 +284,7 @@ Partial Public Class Network_Data
         End If
     End Sub
 
-    Private Sub DataGridView1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Data1.DragDrop
+    Private Sub Data1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Data1.DragDrop
         'Drag droppato nella griglia
         'Diversamente da quanto avviene nel cambio zona idronica, qui si deve
         'individuare il device indicato dal drag and drop e determinare
@@ -299,7 +295,7 @@ Partial Public Class Network_Data
         Dim nodeData As NodeInfo
         Dim NodoCentrale() As TreeNode
         Dim selNode As TreeNode
-        drag = CType(e.Data.GetData(System.Windows.Forms.DataFormats.Text).ToString, String)
+        drag = e.Data.GetData(System.Windows.Forms.DataFormats.Text).ToString
 
         TimerChange.Enabled = True
 
@@ -400,7 +396,7 @@ Partial Public Class Network_Data
             Me.Button5.Text = "Stop Search"
 
             CommLog.AddNormalString("-> Init Sniffer Table", Color.Blue)
-            ' TimerChange stays off during the search; DataGridView1_DragDrop turns it back on.
+            ' TimerChange stays off during the search; Data1_DragDrop turns it back on.
             TimerChange.Enabled = False
             Me.Button4.BackColor = System.Drawing.Color.FromName("Control")
 

@@ -20,12 +20,12 @@ Partial Public Class Network_Data
         TimerWrite.Interval = 500
         ' Only the first matching row is handled per tick. The row stays selected here until
         ' newDomain is cleared for it.
-        Dim colorMatchingRows As DataRow() = Router.Tables("Device").Select("newDomain <> ''")
-        If colorMatchingRows.Length > 0 Then
+        Dim matchingRows As DataRow() = Router.Tables("Device").Select("newDomain <> ''")
+        If matchingRows.Length > 0 Then
 
-            ProgressForm.Label1.Text = "Write String to device " & colorMatchingRows(0).Item("Address") & "... please wait"
-            CommLog.AddNormalString("-> Write String informations to device " & colorMatchingRows(0).Item("Address"), Color.Blue)
-            m.Adr = CInt(colorMatchingRows(0).Item("Address"))
+            ProgressForm.Label1.Text = "Write String to device " & matchingRows(0).Item("Address") & "... please wait"
+            CommLog.AddNormalString("-> Write String informations to device " & matchingRows(0).Item("Address"), Color.Blue)
+            m.Adr = CInt(matchingRows(0).Item("Address"))
             m.Com = Command.COMMAND_Write_Sequential_Data
             m.Len = 51
             ' ReDim with upper bound 51 gives 52 bytes, indices 0 to 51. The three text fields
@@ -36,7 +36,7 @@ Partial Public Class Network_Data
             dataBuffer(2) = &HC0
             ' Each field is exactly 16 bytes: newDomain at 3 to 18, newZonaIdronica at 19 to 34,
             ' newNomeEsteso at 35 to 50. Characters past the 16th are dropped.
-            Dim s As String = CStr(colorMatchingRows(0).Item("newDomain"))
+            Dim s As String = CStr(matchingRows(0).Item("newDomain"))
             Dim char1 As Integer = 0
             While True
                 ' The loop always runs 16 times. Shorter strings leave the rest of their field as
@@ -47,7 +47,7 @@ Partial Public Class Network_Data
                     Exit While
                 End If
             End While
-            s = CStr(colorMatchingRows(0).Item("newZonaIdronica"))
+            s = CStr(matchingRows(0).Item("newZonaIdronica"))
             char1 = 0
             While True
                 If char1 < s.Length Then dataBuffer(char1 + 19) = Asc(s.Chars(char1))
@@ -56,7 +56,7 @@ Partial Public Class Network_Data
                     Exit While
                 End If
             End While
-            s = CStr(colorMatchingRows(0).Item("newNomeEsteso"))
+            s = CStr(matchingRows(0).Item("newNomeEsteso"))
             char1 = 0
             While True
                 If char1 < s.Length Then dataBuffer(char1 + 35) = Asc(s.Chars(char1))
@@ -75,12 +75,12 @@ Partial Public Class Network_Data
             Exit Sub
         End If
         ' Reached only when no row has newDomain pending.
-        colorMatchingRows = Router.Tables("Device").Select("newType <> ''")
-        If colorMatchingRows.Length > 0 Then
+        matchingRows = Router.Tables("Device").Select("newType <> ''")
+        If matchingRows.Length > 0 Then
 
-            ProgressForm.Label1.Text = "Write Configuration to device " & colorMatchingRows(0).Item("Address") & "... please wait"
-            CommLog.AddNormalString("-> Write Configurations informations to device " & colorMatchingRows(0).Item("Address"), Color.Blue)
-            m.Adr = CInt(colorMatchingRows(0).Item("Address"))
+            ProgressForm.Label1.Text = "Write Configuration to device " & matchingRows(0).Item("Address") & "... please wait"
+            CommLog.AddNormalString("-> Write Configurations informations to device " & matchingRows(0).Item("Address"), Color.Blue)
+            m.Adr = CInt(matchingRows(0).Item("Address"))
             m.Com = Command.COMMAND_Write_Sequential_Data
             ' Upper bound 37 gives 38 bytes, which matches m.Len. Bytes 18 to 37 hold ten 2-byte
             ' short addresses.
@@ -91,60 +91,60 @@ Partial Public Class Network_Data
             dataBuffer(2) = &H80
             ' Only types 125, 126 and 127 are mapped (to 0, 1, 2). Any other value leaves byte 3
             ' at zero.
-            If (colorMatchingRows(0).Item("NewType") = "125") Then dataBuffer(3) = 0
-            If (colorMatchingRows(0).Item("NewType") = "126") Then dataBuffer(3) = 1
-            If (colorMatchingRows(0).Item("NewType") = "127") Then dataBuffer(3) = 2
-            If colorMatchingRows(0).Item("NewAccessPoint") = "False" Then dataBuffer(4) = 0 Else dataBuffer(4) = 1
-            dataBuffer(5) = CByte(colorMatchingRows(0).Item("newTXAccessPoint"))
+            If (matchingRows(0).Item("NewType") = "125") Then dataBuffer(3) = 0
+            If (matchingRows(0).Item("NewType") = "126") Then dataBuffer(3) = 1
+            If (matchingRows(0).Item("NewType") = "127") Then dataBuffer(3) = 2
+            If matchingRows(0).Item("NewAccessPoint") = "False" Then dataBuffer(4) = 0 Else dataBuffer(4) = 1
+            dataBuffer(5) = CByte(matchingRows(0).Item("newTXAccessPoint"))
             Dim xstr As String
             For i = 0 To 9
                 xstr = "NewS" & CStr(i + 1)
                 ' Byte 6 counts the non-zero slots among NewS1 to NewS10. It does not require them
                 ' to be contiguous. valore is local, so the count starts at 0 on every tick.
-                If colorMatchingRows(0).Item(xstr) > 0 Then
+                If matchingRows(0).Item(xstr) > 0 Then
                     valore = valore + 1
                 End If
             Next i
             dataBuffer(6) = CByte(valore)
-            dataBuffer(7) = CByte(colorMatchingRows(0).Item("NewS1"))
-            dataBuffer(8) = CByte(colorMatchingRows(0).Item("NewS2"))
-            dataBuffer(9) = CByte(colorMatchingRows(0).Item("NewS3"))
-            dataBuffer(10) = CByte(colorMatchingRows(0).Item("NewS4"))
-            dataBuffer(11) = CByte(colorMatchingRows(0).Item("NewS5"))
-            dataBuffer(12) = CByte(colorMatchingRows(0).Item("NewS6"))
-            dataBuffer(13) = CByte(colorMatchingRows(0).Item("NewS7"))
-            dataBuffer(14) = CByte(colorMatchingRows(0).Item("NewS8"))
-            dataBuffer(15) = CByte(colorMatchingRows(0).Item("NewS9"))
-            dataBuffer(16) = CByte(colorMatchingRows(0).Item("NewS10"))
-            dataBuffer(17) = CByte(colorMatchingRows(0).Item("NewAddressMaster"))
+            dataBuffer(7) = CByte(matchingRows(0).Item("NewS1"))
+            dataBuffer(8) = CByte(matchingRows(0).Item("NewS2"))
+            dataBuffer(9) = CByte(matchingRows(0).Item("NewS3"))
+            dataBuffer(10) = CByte(matchingRows(0).Item("NewS4"))
+            dataBuffer(11) = CByte(matchingRows(0).Item("NewS5"))
+            dataBuffer(12) = CByte(matchingRows(0).Item("NewS6"))
+            dataBuffer(13) = CByte(matchingRows(0).Item("NewS7"))
+            dataBuffer(14) = CByte(matchingRows(0).Item("NewS8"))
+            dataBuffer(15) = CByte(matchingRows(0).Item("NewS9"))
+            dataBuffer(16) = CByte(matchingRows(0).Item("NewS10"))
+            dataBuffer(17) = CByte(matchingRows(0).Item("NewAddressMaster"))
             ' Each short address is sent high byte first. For example, "1A2B" becomes 0x1A then
             ' 0x2B.
             Try
-                dataBuffer(18) = SHORT_HI(CStr(colorMatchingRows(0).Item("na1")))
-                dataBuffer(19) = SHORT_LO(CStr(colorMatchingRows(0).Item("na1")))
-                dataBuffer(20) = SHORT_HI(CStr(colorMatchingRows(0).Item("na2")))
-                dataBuffer(21) = SHORT_LO(CStr(colorMatchingRows(0).Item("na2")))
-                dataBuffer(22) = SHORT_HI(CStr(colorMatchingRows(0).Item("na3")))
-                dataBuffer(23) = SHORT_LO(CStr(colorMatchingRows(0).Item("na3")))
-                dataBuffer(24) = SHORT_HI(CStr(colorMatchingRows(0).Item("na4")))
-                dataBuffer(25) = SHORT_LO(CStr(colorMatchingRows(0).Item("na4")))
-                dataBuffer(26) = SHORT_HI(CStr(colorMatchingRows(0).Item("na5")))
-                dataBuffer(27) = SHORT_LO(CStr(colorMatchingRows(0).Item("na5")))
-                dataBuffer(28) = SHORT_HI(CStr(colorMatchingRows(0).Item("na6")))
-                dataBuffer(29) = SHORT_LO(CStr(colorMatchingRows(0).Item("na6")))
-                dataBuffer(30) = SHORT_HI(CStr(colorMatchingRows(0).Item("na7")))
-                dataBuffer(31) = SHORT_LO(CStr(colorMatchingRows(0).Item("na7")))
-                dataBuffer(32) = SHORT_HI(CStr(colorMatchingRows(0).Item("na8")))
-                dataBuffer(33) = SHORT_LO(CStr(colorMatchingRows(0).Item("na8")))
-                dataBuffer(34) = SHORT_HI(CStr(colorMatchingRows(0).Item("na9")))
-                dataBuffer(35) = SHORT_LO(CStr(colorMatchingRows(0).Item("na9")))
-                dataBuffer(36) = SHORT_HI(CStr(colorMatchingRows(0).Item("na10")))
-                dataBuffer(37) = SHORT_LO(CStr(colorMatchingRows(0).Item("na10")))
+                dataBuffer(18) = SHORT_HI(CStr(matchingRows(0).Item("na1")))
+                dataBuffer(19) = SHORT_LO(CStr(matchingRows(0).Item("na1")))
+                dataBuffer(20) = SHORT_HI(CStr(matchingRows(0).Item("na2")))
+                dataBuffer(21) = SHORT_LO(CStr(matchingRows(0).Item("na2")))
+                dataBuffer(22) = SHORT_HI(CStr(matchingRows(0).Item("na3")))
+                dataBuffer(23) = SHORT_LO(CStr(matchingRows(0).Item("na3")))
+                dataBuffer(24) = SHORT_HI(CStr(matchingRows(0).Item("na4")))
+                dataBuffer(25) = SHORT_LO(CStr(matchingRows(0).Item("na4")))
+                dataBuffer(26) = SHORT_HI(CStr(matchingRows(0).Item("na5")))
+                dataBuffer(27) = SHORT_LO(CStr(matchingRows(0).Item("na5")))
+                dataBuffer(28) = SHORT_HI(CStr(matchingRows(0).Item("na6")))
+                dataBuffer(29) = SHORT_LO(CStr(matchingRows(0).Item("na6")))
+                dataBuffer(30) = SHORT_HI(CStr(matchingRows(0).Item("na7")))
+                dataBuffer(31) = SHORT_LO(CStr(matchingRows(0).Item("na7")))
+                dataBuffer(32) = SHORT_HI(CStr(matchingRows(0).Item("na8")))
+                dataBuffer(33) = SHORT_LO(CStr(matchingRows(0).Item("na8")))
+                dataBuffer(34) = SHORT_HI(CStr(matchingRows(0).Item("na9")))
+                dataBuffer(35) = SHORT_LO(CStr(matchingRows(0).Item("na9")))
+                dataBuffer(36) = SHORT_HI(CStr(matchingRows(0).Item("na10")))
+                dataBuffer(37) = SHORT_LO(CStr(matchingRows(0).Item("na10")))
             Catch ex As Exception
                 ' If any short address fails to parse, no message is sent for this row. Clearing
                 ' NewType drops it from the pending set, and the timer is re-enabled so the next
                 ' row is tried.
-                colorMatchingRows(0).Item("NewType") = ""
+                matchingRows(0).Item("NewType") = ""
                 TimerWrite.Enabled = True
                 Exit Sub
             End Try
@@ -211,20 +211,20 @@ Partial Public Class Network_Data
         Dim addr As Integer
         Dim ostr As String
         Dim masterRows As DataRow()
-        Dim colorMatchingRows As DataRow() = Router.Tables("Device").Select("Type = 'Master'")
-        For i = 0 To colorMatchingRows.Length - 1
+        Dim matchingRows As DataRow() = Router.Tables("Device").Select("Type = 'Master'")
+        For i = 0 To matchingRows.Length - 1
             ndata = New NodeInfo
             node1 = New TreeNode()
-            ndata.IdronicZonename = CStr(colorMatchingRows(i).Item("ZonaIdronica"))
-            ndata.Address = CInt(colorMatchingRows(i).Item("Address"))
-            ndata.ShortAddress = CStr(colorMatchingRows(i).Item("Short"))
-            ndata.Name = CStr(colorMatchingRows(i).Item("NomeEsteso"))
-            ndata.MasterAddress = CInt(colorMatchingRows(i).Item("AddressMaster"))
-            ndata.HasAccessPoint = CBool(colorMatchingRows(i).Item("AccessPoint"))
-            ndata.TimeAccessPoint = CInt(colorMatchingRows(i).Item("TimeTXAccessPoint"))
+            ndata.IdronicZonename = CStr(matchingRows(i).Item("ZonaIdronica"))
+            ndata.Address = CInt(matchingRows(i).Item("Address"))
+            ndata.ShortAddress = CStr(matchingRows(i).Item("Short"))
+            ndata.Name = CStr(matchingRows(i).Item("NomeEsteso"))
+            ndata.MasterAddress = CInt(matchingRows(i).Item("AddressMaster"))
+            ndata.HasAccessPoint = CBool(matchingRows(i).Item("AccessPoint"))
+            ndata.TimeAccessPoint = CInt(matchingRows(i).Item("TimeTXAccessPoint"))
             ndata.Type = 0
             ndata.Offline = False
-            If colorMatchingRows(i).Item("Terminale") = 1 Then
+            If matchingRows(i).Item("Terminale") = 1 Then
                 ndata.HasTerminal = True
             Else
                 ndata.HasTerminal = False
@@ -248,10 +248,10 @@ Partial Public Class Network_Data
         Next i
         ' Creates one offline "?" master for each AddressMaster that no Master row has. Its zone
         ' name comes from the first slave that refers to it.
-        colorMatchingRows = Router.Tables("Device").Select("Type = 'Slave'")
-        If colorMatchingRows.Length > 0 Then
-            For i = 0 To colorMatchingRows.Length - 1
-                addr = CInt(colorMatchingRows(i).Item("AddressMaster"))
+        matchingRows = Router.Tables("Device").Select("Type = 'Slave'")
+        If matchingRows.Length > 0 Then
+            For i = 0 To matchingRows.Length - 1
+                addr = CInt(matchingRows(i).Item("AddressMaster"))
                 masterRows = Router.Tables("Device").Select("Type = 'Master' AND Address = '" & CStr(addr) & "'")
                 If masterRows.Length = 0 Then
                     masterRows = Router.Tables("Device").Select("Type = 'Slave' AND AddressMaster = '" & CStr(addr) & "'")
@@ -277,20 +277,20 @@ Partial Public Class Network_Data
             Next i
         End If
         ' A slave whose master node cannot be found is left out of the tree.
-        colorMatchingRows = Router.Tables("Device").Select("Type = 'Slave'")
-        For i = 0 To colorMatchingRows.Length - 1
+        matchingRows = Router.Tables("Device").Select("Type = 'Slave'")
+        For i = 0 To matchingRows.Length - 1
             ndata = New NodeInfo
             node1 = New TreeNode()
-            ndata.IdronicZonename = CStr(colorMatchingRows(i).Item("ZonaIdronica"))
-            ndata.Address = CInt(colorMatchingRows(i).Item("Address"))
-            ndata.ShortAddress = CStr(colorMatchingRows(i).Item("Short"))
-            ndata.Name = CStr(colorMatchingRows(i).Item("NomeEsteso"))
-            ndata.MasterAddress = CInt(colorMatchingRows(i).Item("AddressMaster"))
-            ndata.HasAccessPoint = CBool(colorMatchingRows(i).Item("AccessPoint"))
-            ndata.TimeAccessPoint = CInt(colorMatchingRows(i).Item("TimeTXAccessPoint"))
+            ndata.IdronicZonename = CStr(matchingRows(i).Item("ZonaIdronica"))
+            ndata.Address = CInt(matchingRows(i).Item("Address"))
+            ndata.ShortAddress = CStr(matchingRows(i).Item("Short"))
+            ndata.Name = CStr(matchingRows(i).Item("NomeEsteso"))
+            ndata.MasterAddress = CInt(matchingRows(i).Item("AddressMaster"))
+            ndata.HasAccessPoint = CBool(matchingRows(i).Item("AccessPoint"))
+            ndata.TimeAccessPoint = CInt(matchingRows(i).Item("TimeTXAccessPoint"))
             ndata.Type = 1
             ndata.Offline = False
-            nodes1 = TreeView1.Nodes.Find(CStr(colorMatchingRows(i).Item("AddressMaster")), True)
+            nodes1 = TreeView1.Nodes.Find(CStr(matchingRows(i).Item("AddressMaster")), True)
             If nodes1.Length > 0 Then
                 node1 = nodes1(0)
                 ' AddNode takes no parent argument, so the selection made here is the only parent
@@ -306,22 +306,22 @@ Partial Public Class Network_Data
         Next i
         ' Columns s1 to s10 hold the slave addresses a master declares. Addresses not yet in the
         ' tree get an offline "?" node with short address "0000".
-        colorMatchingRows = Router.Tables("Device").Select("Type = 'Master'")
-        If colorMatchingRows.Length > 0 Then
-            For i = 0 To colorMatchingRows.Length - 1
+        matchingRows = Router.Tables("Device").Select("Type = 'Master'")
+        If matchingRows.Length > 0 Then
+            For i = 0 To matchingRows.Length - 1
                 For k = 1 To 10
-                    ostr = CStr(colorMatchingRows(i).Item("s" & CStr(k)))
+                    ostr = CStr(matchingRows(i).Item("s" & CStr(k)))
                     ' "0" marks an empty slot.
                     If ostr <> "0" Then
                         nodes1 = TreeView1.Nodes.Find(ostr, True)
                         If nodes1.Length = 0 Then
-                            nodes1 = TreeView1.Nodes.Find(CStr(colorMatchingRows(i).Item("Address")), True)
+                            nodes1 = TreeView1.Nodes.Find(CStr(matchingRows(i).Item("Address")), True)
                             TreeView1.SelectedNode = nodes1(0)
-                            node1 = AddNode(ostr, "0000", "?", CStr(colorMatchingRows(i).Item("ZonaIdronica")), True, False)
+                            node1 = AddNode(ostr, "0000", "?", CStr(matchingRows(i).Item("ZonaIdronica")), True, False)
                             ndata = New NodeInfo
-                            ndata.IdronicZonename = CStr(colorMatchingRows(i).Item("ZonaIdronica"))
+                            ndata.IdronicZonename = CStr(matchingRows(i).Item("ZonaIdronica"))
                             ndata.Name = "?"
-                            ndata.MasterAddress = CInt(colorMatchingRows(i).Item("Address"))
+                            ndata.MasterAddress = CInt(matchingRows(i).Item("Address"))
                             ndata.HasAccessPoint = False
                             ndata.TimeAccessPoint = 0
                             ndata.Type = 1
@@ -448,7 +448,7 @@ Partial Public Class Network_Data
         Label3.BackColor = Color.Red
     End Sub
 
-    Private Sub DataGridView1_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles Data1.CellPainting
+    Private Sub Data1_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles Data1.CellPainting
         Dim gridBrush, backColorBrush As SolidBrush
         Dim gridLinePen As Pen
         Dim rect As Rectangle
@@ -515,12 +515,12 @@ Partial Public Class Network_Data
             ElseIf e.ColumnIndex = 4 Then
                 ' Row colours are set while column 4 paints, so every repaint of that cell
                 ' reapplies them according to Type.
-                If Router.Tables("Device").Rows(e.RowIndex).Item("Type") = STR3 Then
+                If Router.Tables("Device").Rows(e.RowIndex).Item("Type") = STR_MASTER Then
                     Data1.Rows(e.RowIndex).DefaultCellStyle.ForeColor = Color.Chocolate
                     Data1.Rows(e.RowIndex).DefaultCellStyle.BackColor = Color.Beige
                     Data1.Rows(e.RowIndex).DefaultCellStyle.Font = New Font("Courier New", 8, FontStyle.Bold)
                 End If
-                If Router.Tables("Device").Rows(e.RowIndex).Item("Type") = STR1 Then
+                If Router.Tables("Device").Rows(e.RowIndex).Item("Type") = STR_SLAVE Then
                     Data1.Rows(e.RowIndex).DefaultCellStyle.ForeColor = Color.Black
                     Data1.Rows(e.RowIndex).DefaultCellStyle.BackColor = Color.White
                 End If

@@ -298,8 +298,8 @@ Partial Public Class Network_Data
                 End If
             End If
             oType = "125"
-            If r("Type") = STR3 Then oType = "126"
-            If r("Type") = STR1 Then oType = "127"
+            If r("Type") = STR_MASTER Then oType = "126"
+            If r("Type") = STR_SLAVE Then oType = "127"
             cfg = (oType <> nType) Or (CInt(r("AddressMaster")) <> nMaster) Or (CBool(r("AccessPoint")) <> nAP) Or (CInt(r("TimeTXAccessPoint")) <> nTX)
             For k = 0 To 9
                 If CInt(r("s" & CStr(k + 1))) <> s(k) Then cfg = True
@@ -383,7 +383,7 @@ Partial Public Class Network_Data
     ''' A press starts the drag box both drags read; on the tree it also selects the node under
     ''' it, so a drag or the context menu acts on that node.
     ''' </summary>
-    Private Sub DataGridView1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Data1.MouseDown, TreeView1.MouseDown
+    Private Sub Data1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Data1.MouseDown, TreeView1.MouseDown
         Dim dragSize As Size = SystemInformation.DragSize
         dragBoxFromMouseDown = New Rectangle(New Point(e.X - dragSize.Width \ 2, e.Y - dragSize.Height \ 2), dragSize)
         If sender Is TreeView1 Then
@@ -522,9 +522,9 @@ Partial Public Class Network_Data
             For Each dev As TreeNode In zone.Nodes
                 nd = CType(dev.Tag, NodeInfo)
                 If nd.Type = 0 Then
-                    lines.Add(New String() {"1", STR3, CStr(nd.Address), CStr(nd.ShortAddress), nd.Name})
+                    lines.Add(New String() {"1", STR_MASTER, CStr(nd.Address), CStr(nd.ShortAddress), nd.Name})
                 Else
-                    lines.Add(New String() {"1", STR1, CStr(nd.Address), CStr(nd.ShortAddress), nd.Name})
+                    lines.Add(New String() {"1", STR_SLAVE, CStr(nd.Address), CStr(nd.ShortAddress), nd.Name})
                 End If
                 For Each term As TreeNode In dev.Nodes
                     lines.Add(New String() {"2", "Terminal", CStr(nd.Address), "", term.Text})
@@ -544,7 +544,7 @@ Partial Public Class Network_Data
         Dim i, count As Integer
         Dim b As Brush
         For i = LastLinePrinted To lines.Count - 1
-            If lines(i)(0) = "0" Then b = Brushes.Blue Else If lines(i)(1) = STR3 Then b = Brushes.Chocolate Else b = Brushes.Black
+            If lines(i)(0) = "0" Then b = Brushes.Blue Else If lines(i)(1) = STR_MASTER Then b = Brushes.Chocolate Else b = Brushes.Black
             g.DrawString(lines(i)(1), FontStandard, b, startX + 20 * CInt(lines(i)(0)), StartY + Line * count)
             g.DrawString(lines(i)(2), FontStandard, b, startX + 250, StartY + Line * count)
             g.DrawString(lines(i)(3), FontStandard, b, startX + 330, StartY + Line * count)

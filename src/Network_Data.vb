@@ -170,10 +170,10 @@ Partial Public Class Network_Data
     ''' Const values are copied into each use at compile time, so changing one of these texts
     ''' changes every place that uses it.
     ''' </summary>
-    Const STR1 As String = "Slave"
-    Const STR2 As String = "Idronic Zone"
-    Const STR3 As String = "Master"
-    Const STR4 As String = ""
+    Const STR_SLAVE As String = "Slave"
+    Const STR_ZONE As String = "Idronic Zone"
+    Const STR_MASTER As String = "Master"
+    Const STR_EMPTY As String = ""
 
 #Region " Stampa su Foglio o su Stampante "
 

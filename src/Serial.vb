@@ -492,7 +492,7 @@ Module Serial
 
                             'per ora introdotta la seguente linea per evitare che i router pribero, ossia quelli non tipi
                             'vengano caricati nella lista.
-                            Select Case CType(data.dataBuffer(11), Byte)
+                            Select Case data.dataBuffer(11)
                                 Case Is = 125 'Router
                                     nr("Type") = "Router"
                             End Select
@@ -801,9 +801,7 @@ Module Serial
                     Dim sm As New SerialPortManagerControl.MessageFromPC
                     Select Case data.Com
                         Case Command.COMMAND_Change_Network
-                            Dim scopro As Integer
-                            scopro = data.Adr
-                            sm.Adr = scopro
+                            sm.Adr = data.Adr
                             Dim r() As DataRow
                             ' Initialisation moves each row through selection_received,
                             ' router_initialize_sent and router_change_network_success!. Each step

@@ -142,8 +142,6 @@ Public Class SerialPortManagerControl
     Public Function StartAtSerialPorts(ByVal PortName As String) As Boolean
         ' Try to apply baudrate and open the port
 
-        Dim msg As New ArrayList
-
         Try
             If Me.Comm.IsOpen Then
                 StartAtSerialPorts = False
@@ -175,8 +173,6 @@ Public Class SerialPortManagerControl
 
     Public Sub StopAndClosePort()
         ' Close comm port and stop the timer
-        Dim msg As New ArrayList
-
         Try
             If Me.Comm.IsOpen Then Me.Comm.Close()
             timer.Enabled = False
@@ -219,9 +215,9 @@ Public Class SerialPortManagerControl
     ''' </summary>
     Private Sub SerialPortRXData(ByVal _data As Byte)
 
-        Static UseCes As Boolean = False
-        Static UseCesIndex As Object = 0
-        Static UseCesLength As Integer
+        Static LengthRead As Boolean = False
+        Static DataIndex As Integer = 0
+        Static DataLength As Integer
 
         Try
             ' Identify the beginning of the message
@@ -234,24 +230,24 @@ Public Class SerialPortManagerControl
 
             ' Reading the length byte (6 bytes)
             If MessageStarted = True And ByteIndex = 6 Then
-                ' ByteIndex is 6 after Com, so this byte is the data length. UseCesIndex then
+                ' ByteIndex is 6 after Com, so this byte is the data length. DataIndex then
                 ' counts the data bytes plus the checksum.
                 ByteIndex += 1
                 BufferRX(ByteIndex) = _data
-                UseCesLength = _data
-                UseCes = True
-                UseCesIndex = 0
+                DataLength = _data
+                LengthRead = True
+                DataIndex = 0
                 Exit Sub
             End If
 
             ' Reading End
-            If Chr(_data) = "}" And MessageStarted = True And UseCesIndex = UseCesLength + 1 Then
+            If Chr(_data) = "}" And MessageStarted = True And DataIndex = DataLength + 1 Then
                 ' Only a '}' arriving right after Len data bytes and the checksum closes the
                 ' frame. A '}' anywhere else is kept as data. With Len = 2 the frame closes when
-                ' UseCesIndex = 3.
+                ' DataIndex = 3.
                 ByteIndex += 1
                 BufferRX(ByteIndex) = _data
-                If UseCes = True And UseCesIndex >= UseCesLength Then
+                If LengthRead = True And DataIndex >= DataLength Then
                     ' Process message
                     Dim MessageRx As MessageFromSerial
 
@@ -274,12 +270,12 @@ Public Class SerialPortManagerControl
                     MessageRx.Lq2 = BufferRX(4)
                     MessageRx.Adr = BufferRX(5)
                     MessageRx.Com = BufferRX(6)
-                    MessageRx.Len = UseCesLength
+                    MessageRx.Len = DataLength
                     ' A length of 0 gives an empty dataBuffer.
-                    ReDim MessageRx.dataBuffer(UseCesLength - 1)
+                    ReDim MessageRx.dataBuffer(DataLength - 1)
 
                     Dim i As Integer
-                    For i = 0 To UseCesLength - 1
+                    For i = 0 To DataLength - 1
                         MessageRx.dataBuffer(i) = BufferRX(8 + i)
                     Next
 
@@ -294,13 +290,11 @@ Public Class SerialPortManagerControl
                     Next
                     crc = crc And &HFF
 
-                    Dim rec_crc As Integer
-                    rec_crc = BufferRX(ByteIndex - 1)
                     If crc <> BufferRX(ByteIndex - 1) Then
                         ' CRC not equal
                         MessageStarted = False
-                        UseCesIndex = 0
-                        UseCes = False
+                        DataIndex = 0
+                        LengthRead = False
                         Exit Sub
                     End If
 
@@ -309,8 +303,8 @@ Public Class SerialPortManagerControl
                     If MessageRx.Com <> Command.COMMAND_MicroRadio_Error Then
                         If Not (MessageRx.Com = m_CommandSent) Or Not (MessageRx.Adr = m_AddressSent) Then
                             MessageStarted = False
-                            UseCesIndex = 0
-                            UseCes = False
+                            DataIndex = 0
+                            LengthRead = False
                             Exit Sub
                         End If
                     End If
@@ -320,9 +314,9 @@ Public Class SerialPortManagerControl
                     RaiseEvent ReceivedPacked(MessageRx, False)
 
                     MessageStarted = False
-                    UseCesLength = 0
-                    UseCesIndex = 0
-                    UseCes = False
+                    DataLength = 0
+                    DataIndex = 0
+                    LengthRead = False
                     For ii = 0 To BufferRX.Length - 1
                         BufferRX(ii) = 0
                     Next
@@ -334,15 +328,15 @@ Public Class SerialPortManagerControl
             If MessageStarted = True Then
                 ByteIndex += 1
                 BufferRX(ByteIndex) = _data
-                If UseCes = True Then UseCesIndex += 1
+                If LengthRead = True Then DataIndex += 1
 
             End If
 
         Catch ex As Exception
             ' The next '{' starts a new frame.
             MessageStarted = False
-            UseCesIndex = 0
-            UseCes = False
+            DataIndex = 0
+            LengthRead = False
         End Try
 
     End Sub
@@ -409,9 +403,6 @@ Public Class SerialPortManagerControl
         For i = 1 To messageLenght - 3
             crcv = crcv + TXBuffer(i)
         Next
-        Dim crc As Byte
-        crc = crcv And 255
-
         TXBuffer(messageLenght - 2) = crcv And 255
 
         TXBuffer(messageLenght - 1) = Asc("}")

@@ -7,14 +7,14 @@ Public Class TerminalData
     Private CurrentType As Char
     Private StartBlockAddress As Integer
     Private bytetoread As Integer = 60
-    Private k As Integer
-    Private w As Integer
+    Private ScrollRow As Integer
+    Private SelectedRow As Integer
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        ' k and w keep the scroll position and selected row so they can be restored after the
-        ' table is rebuilt. w keeps its previous value when nothing is selected.
-        k = Dati1.FirstDisplayedScrollingRowIndex
-        If Dati1.SelectedRows.Count > 0 Then w = Dati1.SelectedRows(0).Index
+        ' ScrollRow and SelectedRow keep the scroll position and selected row so they can be restored
+        ' after the table is rebuilt. SelectedRow keeps its previous value when nothing is selected.
+        ScrollRow = Dati1.FirstDisplayedScrollingRowIndex
+        If Dati1.SelectedRows.Count > 0 Then SelectedRow = Dati1.SelectedRows(0).Index
         TimerRead.Interval = 100
         TimerRead.Enabled = True
         BlockIndex = 0
@@ -26,7 +26,7 @@ Public Class TerminalData
         SourceTerminalDataForm = Me
     End Sub
 
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerRead.Tick
+    Private Sub TimerRead_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerRead.Tick
         Dim data(0) As Byte
         ' Stopped first so the next request waits until DataInterpreter re-enables the timer.
         Me.TimerRead.Enabled = False
@@ -104,13 +104,10 @@ Public Class TerminalData
                                     ' its two bytes.
                                     If count + 1 >= 16 And count <= 25 Then
 
-                                        Dim AddressText As String
                                         Dim Address As Integer = (Value And &HFF00) / &H100
                                         Dim Al As Integer = Value And &HFF
-                                        Dim hex As String = Conversion.Hex(Value)
 
-                                        AddressText = "Ad=" & Address & ",Al=" & Al
-                                        NewRow("Value") = AddressText
+                                        NewRow("Value") = "Ad=" & Address & ",Al=" & Al
 
                                     End If
                                     Dati.Tables("Device").Rows.Add(NewRow)
@@ -251,11 +248,11 @@ Public Class TerminalData
                     Case Else
                         Me.TimerRead.Enabled = False
                         Progress.Value = 0
-                        ' k is -1 when the grid showed no rows at the click, and then nothing is
+                        ' ScrollRow is -1 when the grid showed no rows at the click, and then nothing is
                         ' restored. A row the new table no longer has is not restored either.
-                        If k >= 0 Then
-                            If k < Dati1.RowCount Then Dati1.FirstDisplayedScrollingRowIndex = k
-                            If w < Dati1.RowCount Then Dati1.Rows(w).Selected = True
+                        If ScrollRow >= 0 Then
+                            If ScrollRow < Dati1.RowCount Then Dati1.FirstDisplayedScrollingRowIndex = ScrollRow
+                            If SelectedRow < Dati1.RowCount Then Dati1.Rows(SelectedRow).Selected = True
                         End If
                 End Select
         End Select
@@ -268,7 +265,7 @@ Public Class TerminalData
         Me.Close()
     End Sub
 
-    Private Sub DataGridView1_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles Dati1.CellPainting
+    Private Sub Dati1_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles Dati1.CellPainting
         ' RowIndex is -1 for the header row.
         If Dati.Tables("Device").Rows.Count = 0 Then Exit Sub
         If e.RowIndex < 0 Then Exit Sub
@@ -302,21 +299,21 @@ Public Class TerminalData
         Dim Msg As SerialPortManagerControl.MessageFromPC
         Dim loop1 As Integer
 
-        Dim ListAnalog() As DataRow = Dati.Tables("Device").Select("write=''")
+        Dim PendingRows() As DataRow = Dati.Tables("Device").Select("write=''")
         ' Progress is the share already written: with 96 rows and 64 pending it shows 100 - 66.7 =
         ' 33.
-        If ListAnalog.Length > 0 Then Progress.Value = 100 - ((ListAnalog.Length * 100) / Dati.Tables("Device").Rows.Count)
+        If PendingRows.Length > 0 Then Progress.Value = 100 - ((PendingRows.Length * 100) / Dati.Tables("Device").Rows.Count)
 
         ' scrive devices analogiche (32 numeri analogici per ogni blocco)
-        ListAnalog = Dati.Tables("Device").Select("write = '' AND Type = 'An'")
-        Dim count As Integer = ListAnalog.Length
+        PendingRows = Dati.Tables("Device").Select("write = '' AND Type = 'An'")
+        Dim count As Integer = PendingRows.Length
         If count >= 32 Then count = 32
         If count > 0 Then
             Bytetowrite = count * 2
             ' Values are packed one after another from the first pending row's address, so the
             ' pending rows of a type must have consecutive indexes. Analog index n maps to 2n +
             ' 798: index 1 to 800, index 33 to 864, matching the read addresses.
-            StartBlockAddress = ListAnalog(0).Item("Index") * 2 + 798
+            StartBlockAddress = PendingRows(0).Item("Index") * 2 + 798
 
             ' Upper bound 2 + Bytetowrite gives 3 header bytes plus the data. For 32 analog values
             ' that is 67 bytes, which is also Msg.Len.
@@ -326,7 +323,7 @@ Public Class TerminalData
             Value(2) = CInt(StartBlockAddress And &HFF&)
             index = 3
             For loop1 = 0 To count - 1
-                Dim tmp$ = ListAnalog(loop1).Item("Value")
+                Dim tmp$ = PendingRows(loop1).Item("Value")
                 If InStr(tmp, "Ad=") Then
                     ' "Ad=3,Al=5" goes back as the bytes 3 and 5 it was read from.
                     Dim AdAl() As String = Split(Mid(tmp, 4), ",Al=")
@@ -335,10 +332,10 @@ Public Class TerminalData
                 Else
                     ' Negative values split as two's complement: -2 And &HFF00 gives &HFF00, so
                     ' the bytes are 255 and 254.
-                    Value(index) = (ListAnalog(loop1).Item("Value") And &HFF00&) / &H100&
-                    Value(index + 1) = ListAnalog(loop1).Item("Value") And &HFF&
+                    Value(index) = (PendingRows(loop1).Item("Value") And &HFF00&) / &H100&
+                    Value(index + 1) = PendingRows(loop1).Item("Value") And &HFF&
                 End If
-                ListAnalog(loop1).Item("write") = "*"
+                PendingRows(loop1).Item("write") = "*"
                 index += 2
             Next
             Msg.Com = Command.COMMAND_Write_Sequential_Data '"S"c
@@ -356,22 +353,22 @@ Public Class TerminalData
 
         ' scrive devices integer (32 numeri interi per ogni blocco)
 
-        ListAnalog = Dati.Tables("Device").Select("write = '' AND Type = 'Int'")
-        count = ListAnalog.Length
+        PendingRows = Dati.Tables("Device").Select("write = '' AND Type = 'Int'")
+        count = PendingRows.Length
         If count >= 32 Then count = 32
         If count > 0 Then
             Bytetowrite = count * 2
             ' Integer index n maps to 2n + 926: index 1 to 928, index 33 to 992.
-            StartBlockAddress = ListAnalog(0).Item("Index") * 2 + 926
+            StartBlockAddress = PendingRows(0).Item("Index") * 2 + 926
             ReDim Value(2 + Bytetowrite - 1 + 1)
             Value(0) = Bytetowrite
             Value(1) = CInt((StartBlockAddress And &HFF00&) / &H100&)
             Value(2) = CInt(StartBlockAddress And &HFF&)
             index = 3
             For loop1 = 0 To count - 1
-                Value(index) = (ListAnalog(loop1).Item("Value") And &HFF00&) / &H100&
-                Value(index + 1) = ListAnalog(loop1).Item("Value") And &HFF&
-                ListAnalog(loop1).Item("write") = "*"
+                Value(index) = (PendingRows(loop1).Item("Value") And &HFF00&) / &H100&
+                Value(index + 1) = PendingRows(loop1).Item("Value") And &HFF&
+                PendingRows(loop1).Item("write") = "*"
                 index += 2
             Next
             Msg.Com = Command.COMMAND_Write_Sequential_Data '"S"c
@@ -386,22 +383,22 @@ Public Class TerminalData
         End If
 
         ' scrive devices digitali  (32 numeri digitali per ogni blocco)
-        ListAnalog = Dati.Tables("Device").Select("write = '' AND Type = 'Dig'")
-        count = ListAnalog.Length
+        PendingRows = Dati.Tables("Device").Select("write = '' AND Type = 'Dig'")
+        count = PendingRows.Length
         If count >= 32 Then count = 32
         If count > 0 Then
             Bytetowrite = count
             ' Digital index n maps to n + 1055, one byte per variable, so each value must fit in a
             ' byte.
-            StartBlockAddress = ListAnalog(0).Item("Index") + 1056 - 1
+            StartBlockAddress = PendingRows(0).Item("Index") + 1056 - 1
             ReDim Value(2 + Bytetowrite - 1 + 1)
             Value(0) = Bytetowrite
             Value(1) = CInt((StartBlockAddress And &HFF00&) / &H100&)
             Value(2) = CInt(StartBlockAddress And &HFF&)
             index = 3
             For loop1 = 0 To count - 1
-                Value(index) = ListAnalog(loop1).Item("Value")
-                ListAnalog(loop1).Item("write") = "*"
+                Value(index) = PendingRows(loop1).Item("Value")
+                PendingRows(loop1).Item("write") = "*"
                 index += 1
             Next
             Msg.Com = Command.COMMAND_Write_Sequential_Data '"S"c
@@ -457,7 +454,7 @@ Public Class TerminalData
         Lingue.Tables("Device").ReadXml(file)
     End Sub
 
-    Private Sub Timer1_Tick_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         ' Disabled first so this runs once, about 500 ms after the form is created, to start a
         ' read automatically.
         Timer1.Enabled = False
@@ -491,26 +488,9 @@ Public Class TerminalData
 
     Private Sub Printer_PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs)
         Dim g As Graphics = e.Graphics
-        Dim fontTitle As New Font("Arial", 12, FontStyle.Bold)
         Dim fontheader1 As New Font("Arial", 10, FontStyle.Bold)
         Dim FontStandard As New Font("Courier New", 8, FontStyle.Regular)
         Dim FontBold As New Font("Courier New", 8, FontStyle.Bold)
-        Dim FontSmall As New Font("Arial", 6, FontStyle.Regular)
-
-        Dim BrushBlue As Brush = Brushes.Blue
-        Dim BrushBlack As Brush = Brushes.Black
-        Dim BrushRed As Brush = Brushes.Red
-        Dim BrushGray As Brush = Brushes.Gray
-
-        Dim PenRed As New Pen(Color.Red, 1)
-        Dim PenGreen As New Pen(Color.Green, 1)
-        Dim PenGreenW As New Pen(Color.Green, 3)
-        Dim PenBlue As New Pen(Color.Blue, 1)
-        Dim PenBlack As New Pen(Color.Black, 1)
-        Dim PenGray As New Pen(Color.Gray, 9)
-        Dim PenGrayW As New Pen(Color.Black, 2)
-        Dim PenLightBlue As New Pen(Color.Beige, 1)
-        Dim PenLightgray As New Pen(Color.Silver, 1)
 
         Dim startX As Short = 40
         Dim StartY As Short = 70
@@ -529,7 +509,6 @@ Public Class TerminalData
 
         startX = 40
         StartY = 150
-        i = LastRowPrinted
         For i = LastRowPrinted To Dati.Tables("Device").Rows.Count - 1
             g.DrawLine(Pens.LightGray, startX, StartY + Line * count + Line, 800, StartY + Line * count + Line)
             g.DrawString(Dati.Tables("Device").Rows(i).Item("paramName"), FontStandard, Brushes.Black, startX, StartY + Line * count)
