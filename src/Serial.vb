@@ -798,10 +798,8 @@ Module Serial
                 Case SystemStatus.RICHIESTA_CAMBIO_NETWORK
                     'Init device information
                     '************************
-                    Dim sm As New SerialPortManagerControl.MessageFromPC
                     Select Case data.Com
                         Case Command.COMMAND_Change_Network
-                            sm.Adr = data.Adr
                             Dim r() As DataRow
                             ' Initialisation moves each row through selection_received,
                             ' router_initialize_sent and router_change_network_success!. Each step
@@ -819,7 +817,6 @@ Module Serial
 
                         Case Command.COMMAND_Write_Sequential_Data
                             'set ack - assegnamento router information
-                            sm.Adr = data.Adr
                             Dim r() As DataRow
                             r = NewDevice.NewRouter.Tables("Device").Select("RequestStatus='selection_received' AND Enabled=true AND address='" & data.Adr & "'")
                             If r.Length > 0 Then

@@ -141,7 +141,7 @@ Partial Public Class Network_Data
             ShowRowProperty(r(0))
         Else
             property_mac.Text = ""
-            property_short.Text = CStr(nd.ShortAddress)
+            property_short.Text = nd.ShortAddress
             property_softrel.Text = ""
         End If
         ' A zone shows no address, so UpdateNodeProperty knows the fields are the zone's.
@@ -522,9 +522,9 @@ Partial Public Class Network_Data
             For Each dev As TreeNode In zone.Nodes
                 nd = CType(dev.Tag, NodeInfo)
                 If nd.Type = 0 Then
-                    lines.Add(New String() {"1", STR_MASTER, CStr(nd.Address), CStr(nd.ShortAddress), nd.Name})
+                    lines.Add(New String() {"1", STR_MASTER, CStr(nd.Address), nd.ShortAddress, nd.Name})
                 Else
-                    lines.Add(New String() {"1", STR_SLAVE, CStr(nd.Address), CStr(nd.ShortAddress), nd.Name})
+                    lines.Add(New String() {"1", STR_SLAVE, CStr(nd.Address), nd.ShortAddress, nd.Name})
                 End If
                 For Each term As TreeNode In dev.Nodes
                     lines.Add(New String() {"2", "Terminal", CStr(nd.Address), "", term.Text})
