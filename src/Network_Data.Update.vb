@@ -320,6 +320,8 @@ Partial Public Class Network_Data
                             node1 = AddNode(ostr, "0000", "?", CStr(matchingRows(i).Item("ZonaIdronica")), True, False)
                             ndata = New NodeInfo
                             ndata.IdronicZonename = CStr(matchingRows(i).Item("ZonaIdronica"))
+                            ndata.Address = CInt(ostr)
+                            ndata.ShortAddress = "0000"
                             ndata.Name = "?"
                             ndata.MasterAddress = CInt(matchingRows(i).Item("Address"))
                             ndata.HasAccessPoint = False
@@ -327,6 +329,10 @@ Partial Public Class Network_Data
                             ndata.Type = 1
                             ndata.Offline = True
                             node1.Tag = ndata
+                            ' The placeholder takes its slot's place among the zone's slaves, so the
+                            ' slot order is kept when the master is written.
+                            node1.Remove()
+                            nodes1(0).Parent.Nodes.Insert(Math.Min(k, nodes1(0).Parent.Nodes.Count), node1)
                         End If
                     End If
                 Next k

@@ -322,6 +322,26 @@ Public Class NetworkDataTests
     End Sub
 
     <Fact>
+    Public Sub UpdateNetworkWritesAMasterThatListsASlaveNotFound()
+        ' Master 1 still lists slave 2, which has left the network; only its time to access point changes.
+        OpenAndSearch(Sub(m) m.FindDevice(2).Dissociated = True)
+        fx.Ui(Sub()
+                  Dim n As RaldeRix.Network_Data = F.Network_Data
+                  n.Button7.PerformClick()
+                  n.TreeView1.SelectedNode = Node(1)
+                  n.property_time.Text = "7"
+                  Raise(n.property_time, "OnLeave", EventArgs.Empty)
+              End Sub)
+        Assert.True(fx.WaitFor(Function() F.Network_Data.TimerLamp.Enabled))
+        Assert.Equal("1=*;3=;4=;5=;6=;7=;", Column("Modificato"))
+        UpdateNetwork()
+        Assert.Equal("7|2|3", String.Join("|", Dev(1).Memory(&H82), Dev(1).Memory(&H84), Dev(1).Memory(&H85)))
+        fx.Ui(Sub() F.Network_Data.Button5.PerformClick())
+        WaitReady()
+        Assert.Equal("7", Cell(1, "TimeTXAccessPoint"))
+    End Sub
+
+    <Fact>
     Public Sub UpdateNetworkWritesStringsFirstAndSkipsARowWithABadShortAddress()
         OpenAndSearch()
         BuildZone("XYZ")
